@@ -1,0 +1,66 @@
+Partial Class FrmMain
+    Inherits System.Windows.Forms.Form
+
+    Friend WithEvents TpgAgMethodComplex As System.Windows.Forms.TabPage
+    Friend WithEvents GroupBox13 As System.Windows.Forms.GroupBox
+    Friend WithEvents Label24 As System.Windows.Forms.Label
+    Friend WithEvents Label28 As System.Windows.Forms.Label
+    Friend WithEvents BtnSaveChemical As System.Windows.Forms.Button
+    Friend WithEvents ChkRTU As System.Windows.Forms.CheckBox
+    Friend WithEvents TxtRTUmass As System.Windows.Forms.TextBox
+    Friend WithEvents Chk2CropCycle As System.Windows.Forms.CheckBox
+    Friend WithEvents Txt2CropCycle As System.Windows.Forms.TextBox
+    Friend WithEvents ChkPRZM5Badjust_for_rain As System.Windows.Forms.CheckBox
+    Friend WithEvents ChkAppTiming As System.Windows.Forms.CheckBox
+    Friend WithEvents MenuBLM As System.Windows.Forms.ToolStripMenuItem
+    Friend WithEvents ChkConEval As System.Windows.Forms.CheckBox
+    Friend WithEvents BtnSiteCode As System.Windows.Forms.Button
+    Friend WithEvents ChkShowMitigation As System.Windows.Forms.CheckBox
+    Friend WithEvents ChkVfsmodQuickRun As System.Windows.Forms.CheckBox
+    Friend WithEvents GroupBox15 As System.Windows.Forms.GroupBox
+    Friend WithEvents GrpSDB As System.Windows.Forms.GroupBox
+    Friend WithEvents Label29 As System.Windows.Forms.Label
+    Friend WithEvents TxtSDBdepth As System.Windows.Forms.TextBox
+    Friend WithEvents Label31 As System.Windows.Forms.Label
+    Friend WithEvents TxtSDBRatio As System.Windows.Forms.TextBox
+    Friend WithEvents ChkSOLlimit As System.Windows.Forms.CheckBox
+    Friend WithEvents LblWidth As System.Windows.Forms.Label
+    Friend WithEvents ChkDry As System.Windows.Forms.CheckBox
+    Friend WithEvents Label25 As System.Windows.Forms.Label
+    Friend WithEvents CbxSDBMod As System.Windows.Forms.ComboBox
+    Friend WithEvents MenuSavePWC200 As System.Windows.Forms.ToolStripMenuItem
+    Friend WithEvents MenuImportAI As System.Windows.Forms.ToolStripMenuItem
+    Friend WithEvents LlbAPPEFF As System.Windows.Forms.LinkLabel
+    Friend WithEvents dgvApps As System.Windows.Forms.DataGridView
+    Friend WithEvents btnApps As System.Windows.Forms.Button
+    Friend WithEvents TxtApps2 As System.Windows.Forms.TextBox
+    Friend WithEvents Label32 As System.Windows.Forms.Label
+    Friend WithEvents MenuDevOptions As System.Windows.Forms.ToolStripMenuItem
+    Friend WithEvents LblCAM As System.Windows.Forms.LinkLabel
+    Friend WithEvents Column1 As System.Windows.Forms.DataGridViewTextBoxColumn
+    Friend WithEvents Column2 As System.Windows.Forms.DataGridViewTextBoxColumn
+    Friend WithEvents Column3 As System.Windows.Forms.DataGridViewTextBoxColumn
+    Friend WithEvents Column4 As System.Windows.Forms.DataGridViewTextBoxColumn
+    Friend WithEvents Column6 As System.Windows.Forms.DataGridViewTextBoxColumn
+    Friend WithEvents Column7 As System.Windows.Forms.DataGridViewTextBoxColumn
+    Friend WithEvents Label55 As System.Windows.Forms.Label
+    Friend WithEvents CbxUsePattern_DtD As System.Windows.Forms.ComboBox
+    Friend WithEvents LblLabelRate_DtD As System.Windows.Forms.Label
+    Friend WithEvents TxtLabelRate_DtD As System.Windows.Forms.TextBox
+    Friend WithEvents Label57 As System.Windows.Forms.Label
+    Friend WithEvents TxtWashoff_DtD As System.Windows.Forms.TextBox
+    Friend WithEvents TxtInterval_DtD As System.Windows.Forms.TextBox
+    Friend WithEvents Label59 As System.Windows.Forms.Label
+    Friend WithEvents BtnRateCalc As System.Windows.Forms.Button
+    Friend WithEvents TxtCR_DtD As System.Windows.Forms.TextBox
+    Friend WithEvents lblPOTW_CR As System.Windows.Forms.Label
+    Friend WithEvents TxtSubCap_DtD As System.Windows.Forms.TextBox
+    Friend WithEvents LblSubjectPerCapita As System.Windows.Forms.Label
+    Friend WithEvents LblHelp_DtD As System.Windows.Forms.LinkLabel
+    Friend WithEvents ObnDrySeeding As System.Windows.Forms.RadioButton
+    Friend WithEvents ObnWaterSeeding As System.Windows.Forms.RadioButton
+    Friend WithEvents ChkRiceSeed As System.Windows.Forms.CheckBox
+    Friend WithEvents MenuSeed As System.Windows.Forms.ToolStripMenuItem
+    Friend WithEvents MenuViewVFSsum As System.Windows.Forms.ToolStripMenuItem
+
+End Class
