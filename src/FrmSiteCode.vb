@@ -1,4 +1,4 @@
-Imports System.Data.OleDb
+Imports Mono.Data.Sqlite
 
 Public Class FrmSiteCode
 
@@ -21,12 +21,12 @@ Public Class FrmSiteCode
         ShowDialog()
     End Sub
     Private Sub PopulateSite(DatabasePathName As String)
-        Dim strConnectionString As String = "provider=microsoft.jet.oledb.4.0;data source = " + DatabasePathName
-        Dim cn As New OleDbConnection(strConnectionString)
-        Dim cmd As New OleDbCommand(strSQL, cn)
+        Dim strConnectionString As String = "data source = " + DatabasePathName.Replace("\", "/")
+        Dim cn As New SqliteConnection(strConnectionString)
+        Dim cmd As New SqliteCommand(strSQL, cn)
         cn.Open()
         cmd.CommandType = CommandType.Text
-        Dim da As New OleDbDataAdapter(cmd)
+        Dim da As New SqliteDataAdapter(cmd)
         MyTable = New DataTable
         da.Fill(MyTable)
         cn.Close()
