@@ -3,10 +3,7 @@ Imports System.IO
 Partial Public Class FrmMain
     Inherits System.Windows.Forms.Form
 
-    Dim KDsoil As Single
-
-    Dim EMD As String, EMM As String, MAD As String,
-        MAM As String, HAD As String, HAM As String
+    Dim EMD As String
 
     Private Sub WritePRZMINP502(strScenario As String, PRZMMetFileTemp As String, UseRateAdj As Single, AppData(,) As Single, iDeg As Integer, Optional blnVFS As Boolean = False)
         Dim degKOC, degAERO, degDKF, degDKS, degDKW, degDKD, degDKP, degDKH, degAERO_W, degANAER_W, degAQPHOT, degHYDRO, degMWT, degVP, degSOL, degSPHOT As Single

@@ -11,13 +11,6 @@ Partial Public Class FrmMain
 
 #Region "Declarations"
 
-    'variables needed to use VB6 WritePRZM Routine
-    Dim SAND1 As Single
-    Dim CLAY1 As Single
-    Dim SLP As Single
-    Dim FC1 As Single
-    Dim BD1 As Single
-    Dim WP1 As Single
 
 #End Region
 

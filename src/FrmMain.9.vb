@@ -7,8 +7,6 @@ Imports DAO
 Partial Public Class FrmMain
     Inherits System.Windows.Forms.Form
 
-    'register info
-    Dim KDwater As Single
 
     '------------------------
     'chemical  properties

@@ -789,11 +789,11 @@ Partial Public Class FrmMain
             tmpLs(2) = FDstr(tmpLs(2), 3)
             tmpLs(3) = FDstr(tmpLs(3), 20)
 
-            tmpLs(4) = FS(RunoffMass2Pond, 14, 4)
-            tmpLs(5) = FS(Qbe, 14, 4)
-            tmpLs(6) = FS(Qbe_load, 14, 4)
-            tmpLs(7) = FS(Qbl, 14, 4)
-            tmpLs(8) = FS(Qbl_load, 14, 4)
+            tmpLs(4) = FS(RunoffMass2Pond, 14, 4, 3, True)
+            tmpLs(5) = FS(Qbe, 14, 4, 3, True)
+            tmpLs(6) = FS(Qbe_load, 14, 4, 3, True)
+            tmpLs(7) = FS(Qbl, 14, 4, 3, True)
+            tmpLs(8) = FS(Qbl_load, 14, 4, 3, True)
             ' Fields are rejoined with no separator, so the widths set above are all that keeps
             ' the columns apart.
             strsplitPRZM(iDay + 3 - 1) = Join(tmpLs, Nothing)

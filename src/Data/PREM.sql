@@ -23,7 +23,7 @@ INSERT INTO usepattern (UsePattern, Name1, Name2, Scenario, Coast, EMD, EMM, MAD
  (1, 'Low-risk use (no further modeling)', NULL, 'CAalmond.scn', 0, 1, 1, 1, 6, 1, 10, 10.9, 110, 2, 1.5, 0.26, 0.12, 1.0, 18, 40, 6),
  (20, 'Down-the-drain (DtD) products', 'Conceptual: pet, pool, carpet and drain products', 'CAalmond.scn', 0, 1, 1, 1, 6, 1, 10, 10.9, 110, 2, 1.5, 0.26, 0.12, 1.0, 18, 40, 6),
  (30, 'Aquatic application (mosquito and weed control)', 'Conceptual: direct application to water', 'CAalmond.scn', 0, 1, 1, 1, 6, 1, 10, 10.9, 110, 2, 1.5, 0.26, 0.12, 1.0, 18, 40, 6),
- (40, 'Rice', 'Conceptual: rice paddy', 'CArice.scn', 0, 3, 5, 1, 8, 15, 9, 0.6, 290, 0.1, 1.45, 0.38, 0.24, 1.2, 45, 12, 11),
+ (40, 'Rice', 'Conceptual: rice paddy', 'CArice.scn', 0, 23, 5, 1, 8, 15, 9, 0.6, 290, 0.1, 1.45, 0.38, 0.24, 1.2, 45, 12, 11),
  (50, 'Urban: residential and commercial (granule)', NULL, 'CAImperviousRLF.scn', 1, 1, 1, 1, 6, 1, 10, 10.9, 110, 2, 1.5, 0.26, 0.12, 1.0, 18, 40, 6),
  (51, 'Urban: lawns and landscape (spray)', 'Conceptual: urban runoff', 'CAImperviousRLF.scn', 1, 1, 1, 1, 6, 1, 10, 10.9, 110, 2, 1.5, 0.26, 0.12, 1.0, 18, 40, 6),
  (61, 'Almonds and stone fruit (orchard)', 'Conceptual: orchard crops', 'CAalmond.scn', 0, 1, 2, 1, 6, 1, 10, 25.9, 61, 3, 1.55, 0.21, 0.09, 0.6, 10, 60, 5),
