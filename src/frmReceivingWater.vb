@@ -80,8 +80,8 @@ Public Class frmReceivingWater
 
         Call UpdateScenario(newscenarioname)
 
-        RegEva_main.cbxReceivingWaterScenario.Items.Add(newscenarioname)
-        RegEva_main.cbxSedimentBasinScenario.Items.Add(newscenarioname)
+        FrmMain.cbxReceivingWaterScenario.Items.Add(newscenarioname)
+        FrmMain.cbxSedimentBasinScenario.Items.Add(newscenarioname)
 
         Dim message As String
         message = "Modeling scenario of [" + newscenarioname + "] has been created." + vbCr + vbCr

@@ -23,10 +23,10 @@ INSERT INTO usepattern (UsePattern, Name1, Name2, Scenario, Coast, EMD, EMM, MAD
  (1, 'Low-risk use (no further modeling)', NULL, 'CAalmond.scn', 0, 1, 1, 1, 6, 1, 10, 10.9, 110, 2, 1.5, 0.26, 0.12, 1.0, 18, 40, 6),
  (20, 'Down-the-drain (DtD) products', 'Conceptual: pet, pool, carpet and drain products', 'CAalmond.scn', 0, 1, 1, 1, 6, 1, 10, 10.9, 110, 2, 1.5, 0.26, 0.12, 1.0, 18, 40, 6),
  (30, 'Aquatic application (mosquito and weed control)', 'Conceptual: direct application to water', 'CAalmond.scn', 0, 1, 1, 1, 6, 1, 10, 10.9, 110, 2, 1.5, 0.26, 0.12, 1.0, 18, 40, 6),
- (40, 'Rice', 'Conceptual: rice paddy', 'CArice.scn', 0, 23, 5, 1, 8, 15, 9, 0.6, 290, 0.1, 1.45, 0.38, 0.24, 1.2, 45, 12, 11),
+ (40, 'Rice', 'Conceptual: rice paddy', 'CArice.scn', 0, 23, 5, 1, 8, 15, 9, 0.6, 290, 0.1, 1.45, 0.38, 0.24, 1.2, 45, 12, 12),
  (50, 'Urban: residential and commercial (granule)', NULL, 'CAImperviousRLF.scn', 1, 1, 1, 1, 6, 1, 10, 10.9, 110, 2, 1.5, 0.26, 0.12, 1.0, 18, 40, 6),
  (51, 'Urban: lawns and landscape (spray)', 'Conceptual: urban runoff', 'CAImperviousRLF.scn', 1, 1, 1, 1, 6, 1, 10, 10.9, 110, 2, 1.5, 0.26, 0.12, 1.0, 18, 40, 6),
- (61, 'Almonds and stone fruit (orchard)', 'Conceptual: orchard crops', 'CAalmond.scn', 0, 1, 2, 1, 6, 1, 10, 25.9, 61, 3, 1.55, 0.21, 0.09, 0.6, 10, 60, 5),
+ (61, 'Almonds and stone fruit (orchard)', 'Conceptual: orchard crops', 'CAalmond.scn', 0, 1, 2, 1, 6, 1, 10, 25.9, 61, 3, 1.55, 0.21, 0.09, 0.6, 10, 60, 3),
  (65, 'Lettuce and leafy vegetables', 'Conceptual: row crops', 'CAlettuce.scn', 1, 15, 3, 1, 5, 10, 5, 6.8, 89, 1, 1.4, 0.30, 0.15, 1.3, 27, 30, 8),
  (85, 'Tomato (processing)', NULL, 'CAtomato.scn', 0, 1, 4, 15, 7, 1, 9, 3.4, 166, 2, 1.45, 0.33, 0.18, 0.9, 30, 25, 9);
 
@@ -35,7 +35,7 @@ CREATE TABLE usepattern_v4 (ID INTEGER PRIMARY KEY AUTOINCREMENT, UsePattern SMA
   MAM SMALLINT, HAD SMALLINT, HAM SMALLINT, Ksat1 DOUBLE, Suction DOUBLE, SLP DOUBLE, BD1 DOUBLE,
   FC1 DOUBLE, WP1 DOUBLE, OC1 DOUBLE, CLAY1 DOUBLE, SAND1 DOUBLE, TextureClass SMALLINT);
 INSERT INTO usepattern_v4 (UsePattern, Name1, Name2, Scenario, Coast, EMD, EMM, MAD, MAM, HAD, HAM, Ksat1, Suction, SLP, BD1, FC1, WP1, OC1, CLAY1, SAND1, TextureClass) VALUES
- (161, 'CA almond (dw_v4)', NULL, 'CAalmond_v4.scn', 0, 1, 2, 1, 6, 1, 10, 25.9, 61, 3, 1.55, 0.21, 0.09, 0.6, 10, 60, 5),
+ (161, 'CA almond (dw_v4)', NULL, 'CAalmond_v4.scn', 0, 1, 2, 1, 6, 1, 10, 25.9, 61, 3, 1.55, 0.21, 0.09, 0.6, 10, 60, 3),
  (165, 'CA lettuce (dw_v4)', NULL, 'CAlettuce_v4.scn', 1, 15, 3, 1, 5, 10, 5, 6.8, 89, 1, 1.4, 0.30, 0.15, 1.3, 27, 30, 8);
 
 -- Fields 2 to 22 are edited by position in frmReceivingWater, in the order of receivingwater_des.
