@@ -273,8 +273,8 @@ Partial Class FrmMain
         Me.Label33 = New System.Windows.Forms.Label()
         Me.CbxSDBMod = New System.Windows.Forms.ComboBox()
         Me.ChkSOLlimit = New System.Windows.Forms.CheckBox()
-        Me.GroupBox2 = New System.Windows.Forms.GroupBox()
         Me.chkVFS = New System.Windows.Forms.CheckBox()
+        Me.GroupBox2 = New System.Windows.Forms.GroupBox()
         Me.obnVFS = New System.Windows.Forms.RadioButton()
         Me.obnVDD = New System.Windows.Forms.RadioButton()
         Me.Label23 = New System.Windows.Forms.Label()
@@ -543,6 +543,7 @@ Partial Class FrmMain
         '
         'tpgMitigation
         '
+        Me.tpgMitigation.Controls.Add(Me.chkVFS)
         Me.tpgMitigation.Controls.Add(Me.GroupBox2)
         Me.tpgMitigation.Controls.Add(Me.GroupBox3)
         Me.tpgMitigation.Location = New System.Drawing.Point(4, 22)
@@ -2556,9 +2557,17 @@ Partial Class FrmMain
         Me.ChkSOLlimit.Text = "Solubility limit"
         Me.ChkSOLlimit.AutoSize = True
         '
+        'chkVFS
+        '
+        Me.chkVFS.Location = New System.Drawing.Point(8, 8)
+        Me.chkVFS.Name = "chkVFS"
+        Me.chkVFS.Size = New System.Drawing.Size(300, 17)
+        Me.chkVFS.Text = "Vegetative filter strip (VFS)"
+        Me.chkVFS.AutoSize = True
+        Me.chkVFS.Enabled = False
+        '
         'GroupBox2
         '
-        Me.GroupBox2.Controls.Add(Me.chkVFS)
         Me.GroupBox2.Controls.Add(Me.obnVFS)
         Me.GroupBox2.Controls.Add(Me.obnVDD)
         Me.GroupBox2.Controls.Add(Me.Label23)
@@ -2574,24 +2583,16 @@ Partial Class FrmMain
         Me.GroupBox2.Controls.Add(Me.Label26)
         Me.GroupBox2.Controls.Add(Me.cbxRegression)
         Me.GroupBox2.Controls.Add(Me.ChkVfsmodQuickRun)
-        Me.GroupBox2.Location = New System.Drawing.Point(6, 6)
+        Me.GroupBox2.Location = New System.Drawing.Point(6, 32)
         Me.GroupBox2.Name = "GroupBox2"
-        Me.GroupBox2.Size = New System.Drawing.Size(640, 208)
+        Me.GroupBox2.Size = New System.Drawing.Size(640, 182)
         Me.GroupBox2.Text = "Vegetative filter strip"
         Me.GroupBox2.TabStop = False
-        '
-        'chkVFS
-        '
-        Me.chkVFS.Location = New System.Drawing.Point(8, 22)
-        Me.chkVFS.Name = "chkVFS"
-        Me.chkVFS.Size = New System.Drawing.Size(300, 17)
-        Me.chkVFS.Text = "Vegetative filter strip (VFS)"
-        Me.chkVFS.AutoSize = True
-        Me.chkVFS.Enabled = False
+        Me.GroupBox2.Enabled = False
         '
         'obnVFS
         '
-        Me.obnVFS.Location = New System.Drawing.Point(8, 48)
+        Me.obnVFS.Location = New System.Drawing.Point(8, 22)
         Me.obnVFS.Name = "obnVFS"
         Me.obnVFS.Size = New System.Drawing.Size(200, 17)
         Me.obnVFS.Text = "VFSMOD"
@@ -2601,7 +2602,7 @@ Partial Class FrmMain
         '
         'obnVDD
         '
-        Me.obnVDD.Location = New System.Drawing.Point(214, 48)
+        Me.obnVDD.Location = New System.Drawing.Point(214, 22)
         Me.obnVDD.Name = "obnVDD"
         Me.obnVDD.Size = New System.Drawing.Size(250, 17)
         Me.obnVDD.Text = "Vegetated drainage ditch (VDD)"
@@ -2609,7 +2610,7 @@ Partial Class FrmMain
         '
         'Label23
         '
-        Me.Label23.Location = New System.Drawing.Point(8, 76)
+        Me.Label23.Location = New System.Drawing.Point(8, 50)
         Me.Label23.Name = "Label23"
         Me.Label23.Size = New System.Drawing.Size(260, 13)
         Me.Label23.Text = "Along flow direction: length (ft) ="
@@ -2617,14 +2618,14 @@ Partial Class FrmMain
         '
         'txtVL
         '
-        Me.txtVL.Location = New System.Drawing.Point(274, 72)
+        Me.txtVL.Location = New System.Drawing.Point(274, 46)
         Me.txtVL.Name = "txtVL"
         Me.txtVL.Size = New System.Drawing.Size(60, 20)
         Me.txtVL.Text = "10"
         '
         'Label8
         '
-        Me.Label8.Location = New System.Drawing.Point(8, 102)
+        Me.Label8.Location = New System.Drawing.Point(8, 76)
         Me.Label8.Name = "Label8"
         Me.Label8.Size = New System.Drawing.Size(260, 13)
         Me.Label8.Text = "Section 2: runoff fraction ="
@@ -2632,14 +2633,14 @@ Partial Class FrmMain
         '
         'txtVFScon
         '
-        Me.txtVFScon.Location = New System.Drawing.Point(274, 98)
+        Me.txtVFScon.Location = New System.Drawing.Point(274, 72)
         Me.txtVFScon.Name = "txtVFScon"
         Me.txtVFScon.Size = New System.Drawing.Size(60, 20)
         Me.txtVFScon.Text = "0"
         '
         'Label9
         '
-        Me.Label9.Location = New System.Drawing.Point(340, 102)
+        Me.Label9.Location = New System.Drawing.Point(340, 76)
         Me.Label9.Name = "Label9"
         Me.Label9.Size = New System.Drawing.Size(160, 13)
         Me.Label9.Text = "channelized fraction ="
@@ -2647,14 +2648,14 @@ Partial Class FrmMain
         '
         'txtVFSch
         '
-        Me.txtVFSch.Location = New System.Drawing.Point(506, 98)
+        Me.txtVFSch.Location = New System.Drawing.Point(506, 72)
         Me.txtVFSch.Name = "txtVFSch"
         Me.txtVFSch.Size = New System.Drawing.Size(60, 20)
         Me.txtVFSch.Text = "0"
         '
         'Label16
         '
-        Me.Label16.Location = New System.Drawing.Point(8, 128)
+        Me.Label16.Location = New System.Drawing.Point(8, 102)
         Me.Label16.Name = "Label16"
         Me.Label16.Size = New System.Drawing.Size(260, 13)
         Me.Label16.Text = "fres(0-1) ="
@@ -2662,14 +2663,14 @@ Partial Class FrmMain
         '
         'txtFres
         '
-        Me.txtFres.Location = New System.Drawing.Point(274, 124)
+        Me.txtFres.Location = New System.Drawing.Point(274, 98)
         Me.txtFres.Name = "txtFres"
         Me.txtFres.Size = New System.Drawing.Size(60, 20)
         Me.txtFres.Text = "0"
         '
         'Label17
         '
-        Me.Label17.Location = New System.Drawing.Point(340, 128)
+        Me.Label17.Location = New System.Drawing.Point(340, 102)
         Me.Label17.Name = "Label17"
         Me.Label17.Size = New System.Drawing.Size(160, 13)
         Me.Label17.Text = "fthr(0-1) ="
@@ -2677,14 +2678,14 @@ Partial Class FrmMain
         '
         'txtFthr
         '
-        Me.txtFthr.Location = New System.Drawing.Point(506, 124)
+        Me.txtFthr.Location = New System.Drawing.Point(506, 98)
         Me.txtFthr.Name = "txtFthr"
         Me.txtFthr.Size = New System.Drawing.Size(60, 20)
         Me.txtFthr.Text = "0.4"
         '
         'Label26
         '
-        Me.Label26.Location = New System.Drawing.Point(8, 154)
+        Me.Label26.Location = New System.Drawing.Point(8, 128)
         Me.Label26.Name = "Label26"
         Me.Label26.Size = New System.Drawing.Size(260, 13)
         Me.Label26.Text = "Regression for pesticide reduction:"
@@ -2693,14 +2694,14 @@ Partial Class FrmMain
         'cbxRegression
         '
         Me.cbxRegression.Items.AddRange(New Object() {"Sabbagh et al. (2009)", "Reichenberger et al. (2019)", "high-Kd >200 (dQ and dE)", "high-Kd >200 (Fph and dE)"})
-        Me.cbxRegression.Location = New System.Drawing.Point(274, 150)
+        Me.cbxRegression.Location = New System.Drawing.Point(274, 124)
         Me.cbxRegression.Name = "cbxRegression"
         Me.cbxRegression.Size = New System.Drawing.Size(250, 21)
         Me.cbxRegression.DropDownStyle = System.Windows.Forms.ComboBoxStyle.DropDownList
         '
         'ChkVfsmodQuickRun
         '
-        Me.ChkVfsmodQuickRun.Location = New System.Drawing.Point(8, 178)
+        Me.ChkVfsmodQuickRun.Location = New System.Drawing.Point(8, 152)
         Me.ChkVfsmodQuickRun.Name = "ChkVfsmodQuickRun"
         Me.ChkVfsmodQuickRun.Size = New System.Drawing.Size(300, 17)
         Me.ChkVfsmodQuickRun.Text = "VFSMOD quick run"
@@ -2717,11 +2718,12 @@ Partial Class FrmMain
         Me.GroupBox3.Controls.Add(Me.Label14)
         Me.GroupBox3.Controls.Add(Me.txtMNGN)
         Me.GroupBox3.Controls.Add(Me.CheckBox2)
-        Me.GroupBox3.Location = New System.Drawing.Point(6, 250)
+        Me.GroupBox3.Location = New System.Drawing.Point(6, 260)
         Me.GroupBox3.Name = "GroupBox3"
         Me.GroupBox3.Size = New System.Drawing.Size(640, 156)
         Me.GroupBox3.Text = "Vegetated drainage ditch"
         Me.GroupBox3.TabStop = False
+        Me.GroupBox3.Enabled = False
         '
         'Label2
         '
