@@ -37,4 +37,35 @@ Public Class FrmMainTests
             Assert.Equal(-1, form.cbxApplicationMethod.SelectedIndex)
         End Using
     End Sub
+
+    <Fact>
+    Public Sub ChecksAndButtonsSetTheirDefaults()
+        Using form As New FrmMain
+            form.Show()
+            form.chkCArice.Checked = True
+            Assert.Equal({"5", "3", "9", "25"}, {form.txtMMflood.Text, form.txtDDflood.Text, form.txtMMdrain.Text, form.txtDDdrain.Text})
+            Assert.False(form.PanRice.Enabled)
+
+            form.chkPRZMdefault.Checked = False
+            form.txtFEXTRC.Text = "0.1"
+            form.chkPRZMdefault.Checked = True
+            Assert.Equal("0.5", form.txtFEXTRC.Text)
+
+            form.TxtApps2.Text = "3"
+            Press(form.btnApps)
+            Assert.Equal(3, form.dgvApps.Rows.Count)
+            form.TxtApps2.Text = "1"
+            Press(form.btnApps)
+            Assert.Equal(1, form.dgvApps.Rows.Count)
+
+            form.CheckBox2.Checked = True
+            Assert.True(form.obnVDD.Checked)
+            Assert.Equal("68", form.txtVL.Text)
+
+            form.txtf1t.Text = "5"
+            form.obnCommericalIndustrial.Checked = True
+            Assert.Equal("", form.txtf1t.Text)
+            Assert.False(form.chkAppExtent.Enabled)
+        End Using
+    End Sub
 End Class
