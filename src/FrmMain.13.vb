@@ -393,8 +393,8 @@ Partial Public Class FrmMain
             MyDeleteFile2(strOut & strFile)
         Next
         My.Computer.FileSystem.CurrentDirectory = BINPath
-        VB.Interaction.Shell(exePFAM & " PFAMinput.txt", AppWinStyle.Hide, True)
-        VB.Interaction.Shell(exePFAMpost & " PFAMinput.txt", AppWinStyle.Hide, True)
+        VB.Interaction.Shell(BINPath & exePFAM & " PFAMinput.txt", AppWinStyle.Hide, True)
+        VB.Interaction.Shell(BINPath & exePFAMpost & " PFAMinput.txt", AppWinStyle.Hide, True)
         My.Computer.FileSystem.CurrentDirectory = APPPath
 
         If Not File.Exists(strOut & "_day.txt") OrElse New FileInfo(strOut & "_day.txt").Length = 0 Then

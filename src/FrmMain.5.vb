@@ -361,7 +361,7 @@ Partial Public Class FrmMain
         ' The writer is closed before Notepad opens the file, so all lines are flushed by then.
         Writer2.Close()
         Writer2 = Nothing
-        reportID2 = Process.Start("notepad.exe", sTempPath & sTempFileName).Id
+        reportID2 = Process.Start(BINPath & "notepad.exe", sTempPath & sTempFileName).Id
 
     End Sub
 
@@ -520,7 +520,7 @@ Partial Public Class FrmMain
         ' directory is set to APPPath, not back to its earlier value. If Shell throws, BINPath
         ' stays current.
         My.Computer.FileSystem.CurrentDirectory = BINPath
-        Call Shell(exePRZM, AppWinStyle.Hide, True)
+        Call Shell(BINPath & exePRZM, AppWinStyle.Hide, True)
         My.Computer.FileSystem.CurrentDirectory = APPPath
 
     End Sub

@@ -198,7 +198,7 @@ Partial Public Class FrmMain
         ' model must start in BINPath. Shell waits with no time limit. If Shell throws, the
         ' directory is not restored.
         My.Computer.FileSystem.CurrentDirectory = BINPath
-        VB.Interaction.Shell(exeVVWM & " VVWMTransfer.txt", AppWinStyle.Hide, True, -1)
+        VB.Interaction.Shell(BINPath & exeVVWM & " VVWMTransfer.txt", AppWinStyle.Hide, True, -1)
         My.Computer.FileSystem.CurrentDirectory = APPPath
 
 
@@ -324,6 +324,9 @@ Partial Public Class FrmMain
         baseflow = rs.Fields("baseflow").Value
 
         rs.Close()
+        ' The benthic conversion factor (pore water to dry sediment) that the reports use.
+        PROPD(0, colSCF) = VVWM_SCF(0, bulk_density, benthic_depth, DOC2, porosity, FROC2, BNMAS)
+        PROPD(iDeg, colSCF) = VVWM_SCF(iDeg, bulk_density, benthic_depth, DOC2, porosity, FROC2, BNMAS)
         '--------------------
         Dim strOut As String
         Dim stream As StreamWriter

@@ -29,12 +29,15 @@ End Module
 
 ''' <summary>
 ''' The program's main window (its default instance, which the dialogs write to), started in a
-''' new folder that holds a copy of the data file and an empty bin folder.
+''' new folder that holds a copy of the data file and of the run-time files in bin.
 ''' </summary>
 Public Module MainWindow
     Public Function Start() As FrmMain
         Dim folder As String = IO.Path.Combine(IO.Path.GetTempPath(), "PREM_" & Guid.NewGuid().ToString("N"))
         IO.Directory.CreateDirectory(IO.Path.Combine(folder, "bin"))
+        For Each f As String In IO.Directory.GetFiles(IO.Path.Combine(AppDomain.CurrentDomain.BaseDirectory, "bin"))
+            IO.File.Copy(f, IO.Path.Combine(folder, "bin", IO.Path.GetFileName(f)))
+        Next
         IO.File.Copy(IO.Path.Combine(AppDomain.CurrentDomain.BaseDirectory, "PREM.dat"), IO.Path.Combine(folder, "PREM.dat"))
         IO.Directory.SetCurrentDirectory(folder)
         Dim form As FrmMain = PREM.My.MyProject.Forms.FrmMain

@@ -1,0 +1,164 @@
+Imports System.IO
+
+''' <summary>Assessments run from the main window through the model stand-ins, to their reports.</summary>
+Public Class AssessmentTests
+    Private Shared ReadOnly Property Forms As PREM.My.MyProject.MyForms
+        Get
+            Return PREM.My.MyProject.Forms
+        End Get
+    End Property
+
+    ''' <summary>Chooses the chemical and use pattern, lets setup fill in the rest, presses the button
+    ''' (Run) and answers every dialog with its first button; returns the messages.</summary>
+    Private Shared Function Run(form As FrmMain, chemical As String, pattern As String, Optional setup As Action = Nothing, Optional button As Button = Nothing) As List(Of String)
+        If chemical IsNot Nothing Then form.cbxChemname.SelectedItem = chemical
+        Using answers As New DialogAnswers()
+            If pattern IsNot Nothing Then form.cbxHPattern.SelectedItem = pattern
+            setup?.Invoke()
+            Press(If(button, form.btnRun))
+            Return answers.Texts
+        End Using
+    End Function
+
+    ''' <summary>The number before " | text" on the line of a report that holds text.</summary>
+    Private Shared Function Number(report As String, text As String) As Double
+        Dim line As String = File.ReadAllLines(report).First(Function(l) l.Contains(text))
+        Return CDbl(line.Split("|"c)(0))
+    End Function
+
+    ''' <summary>Points About's user-model tab at the stand-in's folder under models.</summary>
+    Private Shared Sub UseModel(check As CheckBox, box As TextBox, folder As String)
+        Dim about As FrmAbout = Forms.FrmAbout
+        Using New DialogAnswers()
+            WhileShown(about, Sub()
+                                  check.Checked = True
+                                  box.Text = Path.Combine(AppDomain.CurrentDomain.BaseDirectory, "models", folder)
+                                  Press(about.BtnUpdate)
+                              End Sub)
+            PREM.My.MyProject.Forms.FrmMain.AboutToolStripMenuItem.PerformClick()
+        End Using
+    End Sub
+
+    <Fact>
+    Public Sub AgriculturalUseGivesItsRiskQuotientsAndChart()
+        Dim form As FrmMain = MainWindow.Start()
+        Try
+            Dim messages = Run(form, "Chlorpyrifos", "Lettuce and leafy vegetables", Sub()
+                                                                                       form.txtSingleRate.Text = "1.1"
+                                                                                       form.txtApps.Text = "2"
+                                                                                       form.txtInterval.Text = "10"
+                                                                                   End Sub)
+            Assert.StartsWith("PREM simulation finishes successfully", messages.Last())
+            ' The water column's risk quotient is the 1-in-10-year daily EEC over TOX (0.04 ppb).
+            Dim eec As Double = Number("EEC_summary.txt", "daily average, water column")
+            Assert.True(eec > 0)
+            Assert.Equal(eec / 0.04, Number("PREM.txt", "risk quotient"), 0)
+            Assert.Contains("Further evaluation | modeling result", File.ReadAllText("PREM.txt"))
+            Assert.Equal(10957 + 1, File.ReadAllLines("EEC_daily.txt").Length)
+            Assert.True(File.Exists("RQ_daily.txt"))
+            Assert.Equal(30, form.Chart1.Series(0).Points.Count)
+            Assert.Equal("1-in-10-year RQ:", form.LblSTAT.Text)
+
+            ' The chronic plot averages over the test period.
+            Dim acute As String = form.txtEEC00.Text
+            form.ChkChronic.Checked = True
+            form.TxtToxC_water.Text = "0.1"
+            form.txtMA_water.Text = "21"
+            Press(form.BtnPlot_Update)
+            Assert.NotEqual(acute, form.txtEEC00.Text)
+            Assert.StartsWith("Annual max chronic", form.Chart1.ChartAreas(0).AxisY.Title)
+        Finally
+            MainWindow.Close(form)
+        End Try
+    End Sub
+
+    <Fact>
+    Public Sub AquaticUseReachesItsTargetConcentration()
+        Dim form As FrmMain = MainWindow.Start()
+        Try
+            Run(form, "Diuron", "Aquatic application (mosquito and weed control)", Sub() form.txtUseConc.Text = "10")
+            Dim eec As Double = Number("EEC_summary.txt", "daily average, water column")
+            Assert.InRange(eec, 8, 10)
+        Finally
+            MainWindow.Close(form)
+        End Try
+    End Sub
+
+    <Fact>
+    Public Sub DownTheDrainUseGivesTheReleasedConcentration()
+        Dim form As FrmMain = MainWindow.Start()
+        Try
+            Run(form, "Imidacloprid", "Down-the-drain (DtD) products", Sub()
+                                                                             form.CbxUsePattern_DtD.SelectedIndex = 5
+                                                                             form.TxtLabelRate_DtD.Text = "1000"
+                                                                             form.TxtInterval_DtD.Text = "7"
+                                                                             form.txtf3_DtD.Text = "0.5"
+                                                                         End Sub)
+            ' 1000 µg × 1 drain × 0.19 per capita × washoff 1 / 7 days / 300 L × f1 0.76 × f3 0.5
+            Assert.Equal(0.03438, CDbl(form.TxtCR_DtD.Text), 5)
+            Assert.Contains("DtD use pattern | Drain product", File.ReadAllText("PREM.txt"))
+        Finally
+            MainWindow.Close(form)
+        End Try
+    End Sub
+
+    <Fact>
+    Public Sub UrbanUseSplitsTheRateBetweenSurfaces()
+        Dim form As FrmMain = MainWindow.Start()
+        Try
+            Run(form, "Bifenthrin", "Urban: residential and commercial (granule)", Sub()
+                                                                                         form.txtSingleRate.Text = "0.2"
+                                                                                         form.cbxApplicationMethod.SelectedItem = "Broadcast application (lawns)"
+                                                                                         Press(form.btnUpdate)
+                                                                                     End Sub)
+            Assert.Contains("Inputs: treated fractions and other parameters", File.ReadAllText("PREM.txt"))
+            Dim c2() As String = File.ReadAllLines(Path.Combine("bin", "przm5.inp")).SkipWhile(Function(l) Not l.StartsWith("***Record C2")).ElementAt(1).Split(","c)
+            Assert.Equal(18, c2.Length) ' the impervious scenario's three zones
+            Assert.Equal(0.2 * (CDbl(form.txtf1t.Text) + CDbl(form.txtf3t.Text)) / 100, CDbl(c2(5)), 4)
+        Finally
+            MainWindow.Close(form)
+        End Try
+    End Sub
+
+    <Fact>
+    Public Sub RiceIsModeledInThePaddyWithinItsFloodCalendar()
+        Dim form As FrmMain = MainWindow.Start()
+        Try
+            Dim messages = Run(form, "Fipronil", "Rice", Sub()
+                                                             form.txtHolding.Text = "10"
+                                                             form.txtMM1stAPP.Text = "9"
+                                                             form.txtDD1stAPP.Text = "20"
+                                                         End Sub)
+            Assert.Contains(messages, Function(m) m.StartsWith("Late application(s)"))
+            Assert.False(File.Exists("PREM.txt"))
+
+            Using New DialogAnswers()
+                form.txtMM1stAPP.Text = "5"
+                form.txtDD1stAPP.Text = "23"
+                form.txtSingleRate.Text = "0.1"
+                Press(form.btnRun)
+            End Using
+            Assert.Contains("10 | water-holding period (day)", File.ReadAllText("PREM.txt"))
+            Assert.True(Number("EEC_summary.txt", "daily average, water column") > 0)
+        Finally
+            MainWindow.Close(form)
+        End Try
+    End Sub
+
+    <Fact>
+    Public Sub DegradatesAreEvaluatedWithTheParent()
+        Dim form As FrmMain = MainWindow.Start()
+        Try
+            Run(form, "Fipronil", "Almonds and stone fruit (orchard)", Sub()
+                                                                             form.txtSingleRate.Text = "0.5"
+                                                                             form.chkDegEval.Checked = True
+                                                                             form.lstDeg.Items.Add("Fipronil sulfone")
+                                                                         End Sub)
+            Dim daily() As String = File.ReadAllLines("EEC_daily.txt")
+            Assert.Contains("EEC_wat_Degradate1", daily(0))
+            Assert.Contains(daily.Skip(1), Function(l) CDbl(l.Substring(40, 20)) > 0)
+        Finally
+            MainWindow.Close(form)
+        End Try
+    End Sub
+End Class
