@@ -428,21 +428,15 @@ Partial Public Class FrmMain
 
 #Region "Filter strip"
     ''' <summary>
-    ''' The filter strip on BINPath\PRZM5.ZTS: VFSMOD from the user's folder (obnVFS) or the
-    ''' vegetated ditch of OpenChannel (obnVDD) gives each runoff day's water and sediment
-    ''' reductions, kept per scenario and width; VFSPSTrun turns them into the fluxes the water body
-    ''' gets.
+    ''' The filter strip on BINPath\PRZM5.ZTS: VFSMOD from the user's folder gives each runoff day's
+    ''' water and sediment reductions, kept per scenario and strip length; VFSPSTrun turns them into
+    ''' the fluxes the water body gets.
     ''' </summary>
     Private Sub VFS_Main()
-        Dim strCSV As String = BINPath & Path.GetFileNameWithoutExtension(strCropScenario) & "_" & txtVL.Text & If(obnVDD.Checked, ".vdd", ".vfsmod")
+        Dim strCSV As String = BINPath & Path.GetFileNameWithoutExtension(strCropScenario) & "_" & txtVL.Text & ".vfsmod"
         If Not File.Exists(strCSV) Then
             pgbVFSMOD.Visible = True
-            If obnVDD.Checked Then
-                OpenChannel.VDDHYDrun(APPPath, strCSV, PRZMMetFile, dbase, UsePattern, DAYS, AFIELD, txtVL.Text,
-                                      CSng(txtWB.Text), CSng(txtchside.Text), CSng(txtSLP.Text) / 100, CSng(txtMNGN.Text))
-            Else
-                VFSHYDrun(strCSV)
-            End If
+            VFSHYDrun(strCSV)
             pgbVFSMOD.Visible = False
         End If
         VFSPSTrun(strCSV, BINPath & "PRZM5.ZTS")
@@ -667,7 +661,7 @@ Partial Public Class FrmMain
         File.WriteAllText(strZTSfile, Join(propstring, vbCrLf))
 
         Dim sum As New StreamWriter(BINPath & "VFSsum.txt", False)
-        sum.WriteLine("Vegetative filter strip: " & If(obnVDD.Checked, "vegetated drainage ditch", "VFSMOD") & ", " & txtVL.Text & " ft, scenario " & strCropScenario)
+        sum.WriteLine("Vegetative filter strip (VFSMOD): " & txtVL.Text & " ft, scenario " & strCropScenario)
         sum.WriteLine("runoff events: " & nEvent)
         sum.WriteLine("                 into the strip     out of the strip    reduction (%)")
         For Each item As Object() In {New Object() {"runoff (m3)", sumQin, sumQout}, New Object() {"sediment (kg)", sumEin, sumEout}, New Object() {"pesticide (mg)", sumPin, sumPout}}

@@ -161,4 +161,122 @@ Public Class AssessmentTests
             MainWindow.Close(form)
         End Try
     End Sub
+
+    <Fact>
+    Public Sub FilterStripReducesWhatReachesTheWater()
+        Dim form As FrmMain = MainWindow.Start()
+        Try
+            UseModel(Forms.FrmAbout.ChkVFS, Forms.FrmAbout.TxtVFS, "VFSMOD")
+            Dim setup = Sub()
+                            form.txtSingleRate.Text = "1.1"
+                            form.chkVFS.Checked = True
+                            form.txtVL.Text = "30"
+                        End Sub
+            Run(form, "Chlorpyrifos", "Lettuce and leafy vegetables", setup)
+            Dim summary() As String = File.ReadAllLines(Path.Combine("bin", "VFSsum.txt"))
+            Assert.StartsWith("Vegetative filter strip (VFSMOD): 30 ft", summary(0))
+            Dim pesticide() As String = summary.First(Function(l) l.StartsWith("pesticide")).Split(New Char() {" "c}, StringSplitOptions.RemoveEmptyEntries)
+            Assert.True(CDbl(pesticide(pesticide.Length - 1)) > 0) ' reduction (%)
+
+            ' The runoff leaving the strip is what the water body gets.
+            Dim zts = File.ReadAllLines(Path.Combine("bin", "PRZM5.ZTS"))
+            Dim first() As String = File.ReadAllLines(Path.Combine("bin", "CAlettuce_30.vfsmod"))(1).Split(","c)
+            Dim day() As String = zts(CInt(first(0)) + 2).Split(New Char() {" "c}, StringSplitOptions.RemoveEmptyEntries)
+            Assert.Equal((1 - CDbl(first(3)) / 100) * CDbl(first(1)) / 10 / 100, CDbl(day(3)), 4)
+        Finally
+            MainWindow.Close(form)
+        End Try
+    End Sub
+
+    <Fact>
+    Public Sub ApplicationWindowTakesTheMedianOfShiftedRuns()
+        Dim form As FrmMain = MainWindow.Start()
+        Try
+            Run(form, "Diuron", "Tomato (processing)", Sub()
+                                                           form.txtSingleRate.Text = "2"
+                                                           form.CheckBox1.Checked = True
+                                                       End Sub)
+            Assert.Contains("1-in-10-year", File.ReadAllText("EEC_summary.txt"))
+            Assert.True(File.Exists("PREM.txt"))
+        Finally
+            MainWindow.Close(form)
+        End Try
+    End Sub
+
+    <Fact>
+    Public Sub EecModeReportsConcentrationsOnly()
+        Dim form As FrmMain = MainWindow.Start()
+        Try
+            Using New DialogAnswers("=1,21,365")
+                form.MenuModel4EEC.PerformClick()
+            End Using
+            Dim messages = Run(form, "Diuron", "Almonds and stone fruit (orchard)", Sub() form.txtSingleRate.Text = "1")
+            Assert.Contains(messages, Function(m) m.StartsWith("The option for EEC modeling is selected"))
+            Dim report As String = File.ReadAllText("PREM.txt")
+            Assert.Contains("21-day average, water column (ppb)", report)
+            Assert.DoesNotContain("Overall modeling results", report)
+            Assert.Equal("1-in-10-year EEC:", form.LblSTAT.Text)
+        Finally
+            MainWindow.Close(form)
+        End Try
+    End Sub
+
+    <Fact>
+    Public Sub BlmScalesByTheFinalAcuteValue()
+        Dim form As FrmMain = MainWindow.Start()
+        Try
+            UseModel(Forms.FrmAbout.ChkBLM, Forms.FrmAbout.TxtBLM, "BLM")
+            Run(form, "Diuron", "Almonds and stone fruit (orchard)", Sub()
+                                                                           form.txtSingleRate.Text = "1"
+                                                                           form.ChkBLM.Checked = True
+                                                                       End Sub)
+            ' BLM takes the daily peak, scaled by the ecoregion's final acute value.
+            Assert.Contains("daily peak, water column (ppb)", File.ReadAllText("EEC_summary.txt"))
+        Finally
+            MainWindow.Close(form)
+        End Try
+    End Sub
+
+    <Fact>
+    Public Sub ModelsRunAloneWithoutAReport()
+        Dim form As FrmMain = MainWindow.Start()
+        Try
+            Dim messages = Run(form, "Diuron", "Almonds and stone fruit (orchard)", Sub() form.txtSingleRate.Text = "1", form.BtnRunOnly)
+            Assert.StartsWith("The model runs are completed", messages.Last())
+            Assert.True(File.Exists("EEC_daily.txt"))
+            Assert.False(File.Exists("PREM.txt"))
+        Finally
+            MainWindow.Close(form)
+        End Try
+    End Sub
+
+    <Fact>
+    Public Sub WeatherIsAdjustedForTheRainWindow()
+        Dim form As FrmMain = MainWindow.Start()
+        Try
+            Dim messages = Run(form, "Diuron", "Lettuce and leafy vegetables", Sub()
+                                                                                   form.txtSingleRate.Text = "1"
+                                                                                   form.TxtRainWindow.Text = "3"
+                                                                               End Sub, form.Button2)
+            Assert.StartsWith("The adjusted weather file has been written", messages.Last())
+            ' No rain on the three days from the application (15 March) on.
+            Dim adjusted() As String = File.ReadAllLines(Path.Combine("bin", "w23232.dvfRR"))
+            Assert.All(adjusted.Where(Function(l) l.StartsWith(" 0315") Or l.StartsWith(" 0316") Or l.StartsWith(" 0317")),
+                       Sub(l) Assert.Equal("      0.00", l.Substring(7, 10)))
+        Finally
+            MainWindow.Close(form)
+        End Try
+    End Sub
+
+    <Fact>
+    Public Sub RunStopsAtItsOwnChecks()
+        Dim form As FrmMain = MainWindow.Start()
+        Try
+            Assert.Equal("Please specify the chemical (parent AI) for evaluation.", Run(form, Nothing, Nothing).Single())
+            Assert.Equal("Please select the pesticide use pattern.", Run(form, "Diuron", Nothing).Single())
+            Assert.False(File.Exists("PREM.txt"))
+        Finally
+            MainWindow.Close(form)
+        End Try
+    End Sub
 End Class
