@@ -239,7 +239,7 @@ Partial Public Class FrmMain
             Exit Sub
         End If
 
-        System.Diagnostics.Process.Start(SysFun.BINPath & "notepad.exe", strFile)
+        System.Diagnostics.Process.Start(SysFun.BINPath & "notepad.exe", """" & strFile & """")
     End Sub
 
     Private Sub ChkPOTW_RTU_CheckedChanged(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles ChkDtD_RTU.CheckedChanged

@@ -361,7 +361,7 @@ Partial Public Class FrmMain
         ' The writer is closed before Notepad opens the file, so all lines are flushed by then.
         Writer2.Close()
         Writer2 = Nothing
-        reportID2 = Process.Start(BINPath & "notepad.exe", sTempPath & sTempFileName).Id
+        reportID2 = Process.Start(BINPath & "notepad.exe", """" & sTempPath & sTempFileName & """").Id
 
     End Sub
 

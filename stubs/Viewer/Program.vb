@@ -15,6 +15,7 @@ Module Program
             box.Text = name & " (stand-in)" & Environment.NewLine & "Folder: " & Environment.CurrentDirectory
         End If
         form.Controls.Add(box)
+        AddHandler form.Shown, Sub() box.Select(0, 0)
         Application.Run(form)
     End Sub
 End Module
