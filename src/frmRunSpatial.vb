@@ -613,6 +613,7 @@ Public Class FrmRunSpatial
                 'zeroing out surface water for the five days prior to each model run, the false incidence of "high" surface water concentrations on day one can be avoided.
 
                 RunPRZMVVWM_SITE(CONC, iDeg, USEPATTERN0, AppData, UseApps)
+                PrintSITE(pWriter_SITE, MTRS0, USEPATTERN0, UseMass_total, COUNTY_CD, BINPath & "VVWM_" & CHEMNAME_P & If(USEPATTERN0 = 52, 50, USEPATTERN0))
 
                 USEPATTERN0 = USEPATTERN
                 UseApps = 0
@@ -694,6 +695,7 @@ Public Class FrmRunSpatial
         ' The loop only simulates a group when the next one starts, so the last group is run and
         ' written here.
         RunPRZMVVWM_SITE(CONC, iDeg, USEPATTERN0, AppData, UseApps) '/* execute last case */
+        PrintSITE(pWriter_SITE, MTRS0, USEPATTERN0, UseMass_total, COUNTY_CD, BINPath & "VVWM_" & CHEMNAME_P & If(USEPATTERN0 = 52, 50, USEPATTERN0))
         PrintMTRS(CONC, pWriter, MTRS0, COUNTY_CD)
 
         rs.Close()

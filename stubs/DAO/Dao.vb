@@ -32,6 +32,12 @@ End Class
 Public Class Database
     Friend ReadOnly Connection As SqliteConnection
 
+    Shared Sub New()
+        For Each f As Type In {GetType(IifFunction), GetType(CdblFunction), GetType(CintFunction), GetType(FirstFunction)}
+            SqliteFunction.RegisterFunction(f)
+        Next
+    End Sub
+
     Friend Sub New(Name As String)
         ' Paths come with Windows separators; SQLite itself would create a missing file.
         Dim path As String = Name.Replace("\"c, IO.Path.DirectorySeparatorChar)
@@ -45,9 +51,43 @@ Public Class Database
     End Function
 
     Public Sub Execute(Query As String)
+        ' A text file read as a table ([Text;HDR=Yes;Database=folder;].[name#ext]) is loaded into
+        ' a table of its own first.
+        Dim text As Match = Regex.Match(Query, "\[Text;HDR=Yes;Database=([^;]*);\]\.\[([^#\]]+)#(\w+)\]", RegexOptions.IgnoreCase)
+        If text.Success Then
+            ImportText(IO.Path.Combine(text.Groups(1).Value.Replace("\"c, IO.Path.DirectorySeparatorChar), text.Groups(2).Value & "." & text.Groups(3).Value))
+            Query = Query.Replace(text.Value, "[__text__]")
+        End If
         Using cmd As SqliteCommand = Command(Query, Nothing)
             cmd.ExecuteNonQuery()
         End Using
+    End Sub
+
+    ''' <summary>A CSV file with a header line as the table __text__: columns whose values are all
+    ''' numbers are REAL, the others TEXT.</summary>
+    Private Sub ImportText(path As String)
+        Dim lines() As String = IO.File.ReadAllLines(path).Where(Function(l) l.Trim() <> "").ToArray()
+        Dim names() As String = lines(0).Split(","c).Select(Function(n) n.Trim()).ToArray()
+        Dim rows As List(Of String()) = lines.Skip(1).Select(Function(l) l.Split(","c).Select(Function(v) v.Trim()).ToArray()).ToList()
+        Dim numeric(names.Length - 1) As Boolean
+        Dim cols As New List(Of String)
+        For c As Integer = 0 To names.Length - 1
+            Dim ci As Integer = c
+            numeric(c) = rows.All(Function(r) ci < r.Length AndAlso Double.TryParse(r(ci), Globalization.NumberStyles.Float, Globalization.CultureInfo.InvariantCulture, Nothing))
+            cols.Add("[" & names(c) & "] " & If(numeric(c), "REAL", "TEXT"))
+        Next
+        Execute("DROP TABLE IF EXISTS [__text__]")
+        Execute("CREATE TABLE [__text__] (" & String.Join(",", cols) & ")")
+        Dim marks As String = String.Join(",", names.Select(Function(n, i) "@p" & i))
+        For Each r As String() In rows
+            Dim values As New Dictionary(Of String, Object)
+            For c As Integer = 0 To names.Length - 1
+                values("p" & c) = If(c >= r.Length, Nothing, If(numeric(c), CObj(Double.Parse(r(c), Globalization.CultureInfo.InvariantCulture)), r(c)))
+            Next
+            Using cmd As SqliteCommand = Command("INSERT INTO [__text__] VALUES (" & marks & ")", values)
+                cmd.ExecuteNonQuery()
+            End Using
+        Next
     End Sub
 
     Public Sub Close()
@@ -74,10 +114,17 @@ Public Class Database
         Return cmd
     End Function
 
-    ''' <summary>Access's forms that SQLite reads otherwise: ISNULL(x) and DISTINCT(x).</summary>
+    ''' <summary>
+    ''' Access's forms that SQLite reads otherwise: ISNULL(x), DISTINCT(x), and SELECT … INTO t
+    ''' FROM …, which becomes CREATE TABLE t AS SELECT … FROM …. IIF, CDBL, CINT and FIRST are
+    ''' functions registered with SQLite (at the end of this file).
+    ''' </summary>
     Friend Shared Function Translate(Sql As String) As String
         Sql = Regex.Replace(Sql, "\bISNULL\s*\(([^()]*)\)", "(($1) IS NULL)", RegexOptions.IgnoreCase)
-        Return Regex.Replace(Sql, "\bDISTINCT\s*\(([^()]*)\)", "DISTINCT $1", RegexOptions.IgnoreCase)
+        Sql = Regex.Replace(Sql, "\bDISTINCT\s*\(([^()]*)\)", "DISTINCT $1", RegexOptions.IgnoreCase)
+        Dim into As Match = Regex.Match(Sql, "^\s*SELECT\s+(.*?)\s+INTO\s+(\[?\w+\]?)\s+(FROM\b.*)$", RegexOptions.IgnoreCase Or RegexOptions.Singleline)
+        If into.Success Then Sql = "CREATE TABLE " & into.Groups(2).Value & " AS SELECT " & into.Groups(1).Value & " " & into.Groups(3).Value
+        Return Sql
     End Function
 
     Friend Function Fill(cmd As SqliteCommand) As DataTable
@@ -481,5 +528,43 @@ Public Class Index
 
     Public Function CreateField(Name As String, Optional Type As DataTypeEnum = 0) As Field
         Return New Field(Name, Type, 0)
+    End Function
+End Class
+
+''' <summary>Access's IIF(condition, then, else).</summary>
+<SqliteFunction(Name:="IIF", Arguments:=3, FuncType:=FunctionType.Scalar)>
+Friend Class IifFunction
+    Inherits SqliteFunction
+    Public Overrides Function Invoke(args() As Object) As Object
+        Return If(args(0) IsNot Nothing AndAlso Not IsDBNull(args(0)) AndAlso Convert.ToDouble(args(0)) <> 0, args(1), args(2))
+    End Function
+End Class
+
+<SqliteFunction(Name:="CDBL", Arguments:=1, FuncType:=FunctionType.Scalar)>
+Friend Class CdblFunction
+    Inherits SqliteFunction
+    Public Overrides Function Invoke(args() As Object) As Object
+        Return Convert.ToDouble(args(0), Globalization.CultureInfo.InvariantCulture)
+    End Function
+End Class
+
+''' <summary>Access's CINT: the nearest whole number, halves to even.</summary>
+<SqliteFunction(Name:="CINT", Arguments:=1, FuncType:=FunctionType.Scalar)>
+Friend Class CintFunction
+    Inherits SqliteFunction
+    Public Overrides Function Invoke(args() As Object) As Object
+        Return CLng(Math.Round(Convert.ToDouble(args(0), Globalization.CultureInfo.InvariantCulture), MidpointRounding.ToEven))
+    End Function
+End Class
+
+''' <summary>Access's FIRST: the value of the first row of each group.</summary>
+<SqliteFunction(Name:="FIRST", Arguments:=1, FuncType:=FunctionType.Aggregate)>
+Friend Class FirstFunction
+    Inherits SqliteFunction
+    Public Overrides Sub [Step](args() As Object, stepNumber As Integer, ByRef contextData As Object)
+        If stepNumber = 1 Then contextData = args(0)
+    End Sub
+    Public Overrides Function Final(contextData As Object) As Object
+        Return contextData
     End Function
 End Class

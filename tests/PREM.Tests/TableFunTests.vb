@@ -37,4 +37,20 @@ Public Class TableFunTests
         Assert.Equal(2, CInt(TableFun.MyGetMDBValue(db, "usepattern", "APPMETH", "UsePattern=1")))
         db.Close()
     End Sub
+
+    <Fact>
+    Public Sub ImportsATextFileAsATable()
+        Dim db As DAO.Database = OpenDataFile()
+        Dim folder As String = IO.Path.GetTempPath()
+        IO.File.WriteAllLines(IO.Path.Combine(folder, "MTRS.txt"), {"MTRS,CW01,COUNTY_CD", "34, 1.5E-01,34", "M07N03E01, 2.0E+00,34"})
+        TableFun.MyImportTablefromCVS(db, "MTRSEEC", True, folder & "\", "MTRS", "txt")
+        ' Imported again, the old table is replaced; numbers stay numbers and codes stay text.
+        TableFun.MyImportTablefromCVS(db, "MTRSEEC", True, folder & "\", "MTRS", "txt")
+        Dim rs As DAO.Recordset = db.OpenRecordset("select MTRS, CW01 * 2 as twice from MTRSEEC where COUNTY_CD = 34 order by CW01")
+        Assert.Equal("34", rs("MTRS").Value)
+        Assert.Equal(0.3, CDbl(rs("twice").Value), 6)
+        rs.MoveLast()
+        Assert.Equal(2, rs.RecordCount)
+        db.Close()
+    End Sub
 End Class

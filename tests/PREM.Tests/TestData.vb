@@ -12,10 +12,11 @@ Public Module TestData
         Return New DAO.DBEngine().OpenDatabase(CopyOfDataFile())
     End Function
 
-    ''' <summary>Shows a modal dialog through Show, and closes it once check has looked at it.</summary>
+    ''' <summary>Once the dialog is shown, lets check look at it and closes it.</summary>
     Public Sub WhileShown(form As Form, check As Action)
         Dim timer As New Timer With {.Interval = 200}
         AddHandler timer.Tick, Sub()
+                                   If Not form.Visible Then Exit Sub
                                    timer.Stop()
                                    Try
                                        check()
