@@ -82,7 +82,7 @@ Partial Public Class RegEva_main
         End If
     End Sub
 
-    Private Sub btnReceivingWater_Click(ByVal sender As System.Object, ByVal e As System.EventArgs)
+    Private Sub btnReceivingWater_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles btnReceivingWater.Click
         ReceivingWater2.FlowRouting()
     End Sub
 
@@ -322,11 +322,11 @@ Partial Public Class RegEva_main
         frmAbout.ShowDialog()
     End Sub
 
-    Private Sub cbxDrift_SelectedIndexChanged(ByVal sender As System.Object, ByVal e As System.EventArgs)
+    Private Sub cbxDrift_SelectedIndexChanged(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles cbxDrift.SelectedIndexChanged
         DriftUpdate(cbxDrift.SelectedIndex)
     End Sub
 
-    Private Sub lblParaNote_LinkClicked(ByVal sender As System.Object, ByVal e As System.Windows.Forms.LinkLabelLinkClickedEventArgs)
+    Private Sub lblParaNote_LinkClicked(ByVal sender As System.Object, ByVal e As System.Windows.Forms.LinkLabelLinkClickedEventArgs) Handles lblParaNote.LinkClicked
 
         Dim msg As String
         msg = "SOL (ppm): solubility in water" & vbCrLf
@@ -447,12 +447,12 @@ Partial Public Class RegEva_main
 
     End Function
 
-    Private Sub bgwVFSMOD_DoWork(ByVal sender As Object, ByVal e As System.ComponentModel.DoWorkEventArgs)
+    Private Sub bgwVFSMOD_DoWork(ByVal sender As Object, ByVal e As System.ComponentModel.DoWorkEventArgs) Handles bgwVFSMOD.DoWork
         Dim worker As BackgroundWorker = CType(sender, BackgroundWorker)
         e.Result = VFSHYDrun(worker, e)
     End Sub
 
-    Private Sub bgwVFSMOD_ProgressChanged(ByVal sender As Object, ByVal e As System.ComponentModel.ProgressChangedEventArgs)
+    Private Sub bgwVFSMOD_ProgressChanged(ByVal sender As Object, ByVal e As System.ComponentModel.ProgressChangedEventArgs) Handles bgwVFSMOD.ProgressChanged
         pgbVFSMOD.Value = e.ProgressPercentage
         ' UserState carries the elapsed time, and a missing value counts as zero elapsed.
         Dim elapseTime As TimeSpan = If(e.UserState Is Nothing, New TimeSpan, CType(e.UserState, TimeSpan))
@@ -461,7 +461,7 @@ Partial Public Class RegEva_main
         lblETC.Text = "ETC=" & System.Math.Ceiling(elapseTime.TotalSeconds * (100 / e.ProgressPercentage - 1) / 60) & " min"
     End Sub
 
-    Private Sub obnVFSMOD_CheckedChanged(ByVal sender As System.Object, ByVal e As System.EventArgs)
+    Private Sub obnVFSMOD_CheckedChanged(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles obnVFSMOD.CheckedChanged
         If obnVFSMOD.Checked Then
             ' The two buffer inputs are used only by the SWAT variant and are re-enabled when that
             ' variant is chosen.

@@ -1039,4 +1039,36 @@ Module SysFun
         End If
     End Function
 
+    ''' <summary>The folder and name of the file being written or opened (the report, the manual).</summary>
+    Public InputPath As String
+    Public InputName As String
+
+    ' The data viewer: the table that PopulateData shows in a grid, and how it is written back.
+    Private ViewerTable As DataTable
+    Private ViewerAdapter As Mono.Data.Sqlite.SqliteDataAdapter
+
+    ''' <summary>
+    ''' Shows the rows of strSQL (the whole table when Nothing) of the data file in the grid, where
+    ''' they can be edited; strType is the kind of data file ("MDB"), strClause follows the SQL.
+    ''' </summary>
+    Public Sub PopulateData(dgv As DataGridView, DatabasePathName As String, TableName As String, strType As String, strSQL As String, strClause As String)
+        If strSQL Is Nothing Then strSQL = "select * from " & TableName
+        ViewerAdapter = New Mono.Data.Sqlite.SqliteDataAdapter(strSQL & " " & strClause, "data source = " & DatabasePathName.Replace("\", "/"))
+        Dim builder As New Mono.Data.Sqlite.SqliteCommandBuilder(ViewerAdapter)
+        ViewerTable = New DataTable(TableName)
+        ViewerAdapter.Fill(ViewerTable)
+        dgv.DataSource = ViewerTable
+    End Sub
+
+    ''' <summary>Writes the edits made in the data viewer back to the data file; False when there were none.</summary>
+    Public Function SaveChangeFromDataViewer() As Boolean
+        If ViewerTable Is Nothing OrElse ViewerTable.GetChanges() Is Nothing Then Return False
+        ViewerAdapter.Update(ViewerTable)
+        Return True
+    End Function
+
+    ''' <summary>The daily water column and pore water concentrations (µg/L) of a VVWM daily file.</summary>
+    Public Function ReadVVWMDaily(InputPathName As String, iZone As Integer, DAYS As Integer) As Double(,)
+        Return ReadVVWMResults(InputPathName, CStr(iZone), DAYS)
+    End Function
 End Module

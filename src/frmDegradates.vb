@@ -39,6 +39,11 @@ Public Class FrmDegradates
         Me.ShowDialog()
     End Sub
 
+    ''' <summary>Shows the list as its caller filled it.</summary>
+    Public Sub LoadDegradate(ByVal dbase As Database)
+        Me.ShowDialog()
+    End Sub
+
     Public Sub LoadDegradate2(ByVal dbase As Database)
 
         ' Keeps only chemicals whose six rates sum above zero; a null rate makes the sum null,

@@ -5,12 +5,12 @@ Public Class FrmRunSpatial
 
     Dim dbSpatial As Database
     Dim PURTableName As String
-    Dim APPPath As String
+    Friend APPPath As String
     Dim BINPath As String
     Dim exePRZM As String
-    Dim CHEMNAME_P As String
-    Dim nDeg As Integer
-    Dim DAYS As Integer
+    Friend CHEMNAME_P As String
+    Friend nDeg As Integer
+    Friend DAYS As Integer
 
     Public Sub Load_Form(APPPath2 As String, exePRZM2 As String, CHEMNAME_P2 As String, nDeg2 As Integer, DAYS2 As Integer)
 
