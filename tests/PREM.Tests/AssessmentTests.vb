@@ -167,6 +167,10 @@ Public Class AssessmentTests
         Dim form As FrmMain = MainWindow.Start()
         Try
             UseModel(Forms.FrmAbout.ChkVFS, Forms.FrmAbout.TxtVFS, "VFSMOD")
+            Using answers As New DialogAnswers()
+                form.MenuViewVFSsum.PerformClick()
+                Assert.StartsWith("VFS modeling results are not yet available", answers.Texts.Single())
+            End Using
             Dim setup = Sub()
                             form.txtSingleRate.Text = "1.1"
                             form.chkVFS.Checked = True
@@ -275,6 +279,27 @@ Public Class AssessmentTests
             Assert.Equal("Please specify the chemical (parent AI) for evaluation.", Run(form, Nothing, Nothing).Single())
             Assert.Equal("Please select the pesticide use pattern.", Run(form, "Diuron", Nothing).Single())
             Assert.False(File.Exists("PREM.txt"))
+        Finally
+            MainWindow.Close(form)
+        End Try
+    End Sub
+
+    <Fact>
+    Public Sub HenrysLawToolStartsFromTheEpiSuiteFolder()
+        Dim form As FrmMain = MainWindow.Start()
+        Try
+            Assert.False(form.BtnHENRY.Enabled)
+            UseModel(Forms.FrmAbout.ChkEPI, Forms.FrmAbout.TxtEPI, "EPISuite")
+            Assert.True(form.BtnHENRY.Enabled)
+            Dim henry As FrmHENRY = Forms.FrmHENRY
+            WhileShown(henry, Sub() Press(henry.BtnHenryWin))
+            Press(form.BtnHENRY)
+            ' The tool runs as its own process from that folder.
+            Dim started = Directory.GetDirectories("/proc").Where(Function(d) File.Exists(Path.Combine(d, "cmdline")) AndAlso File.ReadAllText(Path.Combine(d, "cmdline")).Contains("HENRYNT.exe")).ToList()
+            Assert.NotEmpty(started)
+            For Each d As String In started
+                Process.GetProcessById(CInt(Path.GetFileName(d))).Kill()
+            Next
         Finally
             MainWindow.Close(form)
         End Try

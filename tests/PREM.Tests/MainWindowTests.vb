@@ -156,6 +156,11 @@ Public Class MainWindowTests
                 form.ChkSCNdwv4.Checked = True
                 Assert.Equal({"CA almond (dw_v4)", "CA lettuce (dw_v4)"}, form.cbxHPattern.Items.Cast(Of String))
                 Assert.True(form.BtnSiteCode.Visible)
+                ' The crop layer lookup lists the scenarios of the data file.
+                Dim codes As Integer
+                WhileShown(Forms.FrmSiteCode, Sub() codes = Forms.FrmSiteCode.DataGridView1.Rows.Count)
+                Press(form.BtnSiteCode)
+                Assert.Equal(6, codes)
             End Using
         Finally
             MainWindow.Close(form)
