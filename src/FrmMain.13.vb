@@ -192,15 +192,7 @@ Partial Public Class FrmMain
     ''' (EEC_daily.txt, EEC_summary.txt, RQ_daily.txt), without the recommendation and report.
     ''' </summary>
     Private Sub RunModelsOnly()
-        If ObnPWC152.Checked Then
-            exePRZM = "PRZM502.exe"
-            exeVVWM = "VVWM102.exe"
-        Else
-            exePRZM = "PRZM508.exe"
-            exeVVWM = "VVWM1032.exe"
-        End If
-        exePFAM = "pfamfortran2.exe"
-        exePFAMpost = "pfampp1.exe"
+        SetModelNames()
 
         Call PREM_Ini(False, True)
         If PREM_ErrorHandle() = -1 Then Exit Sub
@@ -239,6 +231,19 @@ Partial Public Class FrmMain
         Else
             MsgBox("The model runs are completed. Daily EECs are in " & APPPath & "EEC_daily.txt.")
         End If
+    End Sub
+
+    ''' <summary>The models of the chosen PWC version, as BtnRun_Click names them.</summary>
+    Private Sub SetModelNames()
+        If ObnPWC152.Checked Then
+            exePRZM = "PRZM502.exe"
+            exeVVWM = "VVWM102.exe"
+        Else
+            exePRZM = "PRZM508.exe"
+            exeVVWM = "VVWM1032.exe"
+        End If
+        exePFAM = "pfamfortran2.exe"
+        exePFAMpost = "pfampp1.exe"
     End Sub
 
     Private Function OpenReceivingWater(ByVal strName As String) As DAO.Recordset

@@ -12,15 +12,7 @@ Partial Public Class FrmMain
         strCompileMode = "Public"
         strPREM = "Pesticide Registration Evaluation Model (PREM) For Surface Water Protection"
         Version = "5.0"
-        If ObnPWC152.Checked Then
-            exePRZM = "PRZM502.exe"
-            exeVVWM = "VVWM102.exe"
-        Else
-            exePRZM = "PRZM508.exe"
-            exeVVWM = "VVWM1032.exe"
-        End If
-        exePFAM = "pfamfortran2.exe"
-        exePFAMpost = "pfampp1.exe"
+        SetModelNames()
         APPPath = My.Computer.FileSystem.CurrentDirectory & "\"
         SysFun.BINPath = APPPath & "bin\"
 

@@ -2,12 +2,6 @@ Imports System.IO
 
 ''' <summary>Assessments run from the main window through the model stand-ins, to their reports.</summary>
 Public Class AssessmentTests
-    Private Shared ReadOnly Property Forms As PREM.My.MyProject.MyForms
-        Get
-            Return PREM.My.MyProject.Forms
-        End Get
-    End Property
-
     ''' <summary>Chooses the chemical and use pattern, lets setup fill in the rest, presses the button
     ''' (Run) and answers every dialog with its first button; returns the messages.</summary>
     Private Shared Function Run(form As FrmMain, chemical As String, pattern As String, Optional setup As Action = Nothing, Optional button As Button = Nothing) As List(Of String)

@@ -2,12 +2,6 @@ Imports System.Reflection
 
 ''' <summary>The jobs of the main window, from its start, against a copy of the data file.</summary>
 Public Class MainWindowTests
-    Private Shared ReadOnly Property Forms As PREM.My.MyProject.MyForms
-        Get
-            Return PREM.My.MyProject.Forms
-        End Get
-    End Property
-
     Private Shared Sub Choose(form As FrmMain, chemical As String)
         form.cbxChemname.SelectedItem = chemical
     End Sub

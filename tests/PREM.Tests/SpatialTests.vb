@@ -1,12 +1,6 @@
 Imports System.IO
 
 Public Class SpatialTests
-    Private Shared ReadOnly Property Forms As PREM.My.MyProject.MyForms
-        Get
-            Return PREM.My.MyProject.Forms
-        End Get
-    End Property
-
     Private Shared Function Table(db As DAO.Database, sql As String) As List(Of Object())
         Dim rows As New List(Of Object())
         Dim rs As DAO.Recordset = db.OpenRecordset(sql)

@@ -33,6 +33,13 @@ End Module
 ''' new folder that holds a copy of the data file and of the run-time files in bin.
 ''' </summary>
 Public Module MainWindow
+    ''' <summary>The program's default form instances.</summary>
+    Friend ReadOnly Property Forms As PREM.My.MyProject.MyForms
+        Get
+            Return PREM.My.MyProject.Forms
+        End Get
+    End Property
+
     Public Function Start() As FrmMain
         Dim folder As String = IO.Path.Combine(IO.Path.GetTempPath(), "PREM_" & Guid.NewGuid().ToString("N"))
         IO.Directory.CreateDirectory(IO.Path.Combine(folder, "bin"))
