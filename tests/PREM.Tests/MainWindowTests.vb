@@ -1,5 +1,3 @@
-Imports System.Reflection
-
 ''' <summary>The jobs of the main window, from its start, against a copy of the data file.</summary>
 Public Class MainWindowTests
     Private Shared Sub Choose(form As FrmMain, chemical As String)
@@ -299,10 +297,10 @@ Public Class MainWindowTests
     End Sub
 
     <Fact>
-    Public Sub SavedInputsLoadBack()
+    Public Sub SavedInputsLoadBackAndExportForPwc()
         Dim form As FrmMain = MainWindow.Start()
         Try
-            Dim file As String = IO.Path.Combine(IO.Directory.GetCurrentDirectory(), "test.PREM")
+            Dim folder As String = IO.Directory.GetCurrentDirectory()
             Choose(form, "Fipronil")
             Using New DialogAnswers()
                 form.cbxHPattern.SelectedItem = "Lettuce and leafy vegetables"
@@ -322,12 +320,21 @@ Public Class MainWindowTests
             form.TxtHENRY.Text = "1E-05"
             form.chkDegEval.Checked = True
             form.lstDeg.Items.Add("Fipronil sulfone")
-            GetType(FrmMain).GetMethod("Save_Project", BindingFlags.NonPublic Or BindingFlags.Instance).Invoke(form, {file})
+            Using New DialogAnswers("=" & IO.Path.Combine(folder, "test.PREM"), "OK", "=" & IO.Path.Combine(folder, "test.PWC"), "OK")
+                form.SaveToolStripMenuItem.PerformClick()
+                form.MenuSavePWC200.PerformClick()
+            End Using
+            ' The inputs for PWC: the parent's properties, then one line per application.
+            Dim pwc() As String = IO.File.ReadAllLines("test.PWC")
+            Assert.Contains("727, KOC: OC-normalized soil adsorption coefficient (l/kg[OC])", pwc)
+            Assert.Equal({"15, 3, 0.25, 4, 6, 0.97, 0.02", "29, 3, 0.25, 4, 6, 0.97, 0.02", "12, 4, 0.25, 4, 6, 0.97, 0.02"}, pwc.Skip(pwc.Length - 3))
             MainWindow.Close(form)
 
             form = MainWindow.Start()
-            IO.File.Copy(file, "loaded.PREM")
-            GetType(FrmMain).GetMethod("Load_Project", BindingFlags.NonPublic Or BindingFlags.Instance).Invoke(form, {"loaded.PREM", False})
+            IO.File.Copy(IO.Path.Combine(folder, "test.PREM"), "loaded.PREM")
+            Using New DialogAnswers("=" & IO.Path.Combine(IO.Directory.GetCurrentDirectory(), "loaded.PREM"), "OK")
+                form.LoadToolStripMenuItem.PerformClick()
+            End Using
             Assert.Equal("Fipronil", form.cbxChemname.SelectedItem)
             Assert.Equal("Lettuce and leafy vegetables", form.cbxHPattern.SelectedItem)
             Assert.Equal({"0.25", "3", "14", "6", "0.97", "0.02", "10,20", "3", "1E-05"},

@@ -61,8 +61,9 @@ Public Module MainWindow
 End Module
 
 ''' <summary>
-''' Answers the message and input boxes that open while it lives, in order: a button's text
-''' ("Yes", "No", "OK") or "=text" for an input box; with no answer left, the first button.
+''' Answers the message, input and file boxes that open while it lives, in order: a button's text
+''' ("Yes", "No", "OK"), or "=text" for an input box or a file's name; with no answer left, the
+''' first button.
 ''' Texts holds each message.
 ''' </summary>
 Public Class DialogAnswers
@@ -84,6 +85,10 @@ Public Class DialogAnswers
                 Dim buttons = f.Controls.OfType(Of Button)().ToList()
                 Dim choice As String = If(answers.Count > 0, answers.Dequeue(), buttons(0).Text)
                 buttons.First(Function(b) b.Text.Replace("&", "") = choice).PerformClick()
+            ElseIf f.GetType().Name = "DialogForm" Then
+                ' A file dialog: the file name goes into its name box.
+                f.Controls.OfType(Of ComboBox)().ElementAt(1).Text = answers.Dequeue().Substring(1)
+                f.Controls.OfType(Of Button)().First(Function(b) b.Text = "Save" Or b.Text = "Open").PerformClick()
             ElseIf f.GetType() Is GetType(Form) AndAlso f.Modal Then
                 Dim reply As String = If(answers.Count > 0, answers.Dequeue(), "=")
                 f.Controls.OfType(Of TextBox)().First().Text = reply.Substring(1)
