@@ -36,7 +36,8 @@ Module Program
         Dim top() As String = Fields(rec(If(rec.ContainsKey("10"), "19", "15"))(0))
         Dim bd As Double = Num(top(4)), fc As Double = Num(top(6)), wp As Double = Num(top(7))
 
-        Dim nChem As Integer = CInt(Num(Fields(rec("C1")(0))(1)))
+        ' PRZM 5.02 writes record C1 in columns, PRZM 5.08 with commas.
+        Dim nChem As Integer = CInt(Num(rec("C1")(0).Split(New Char() {","c, " "c}, StringSplitOptions.RemoveEmptyEntries)(1)))
         Dim kd() As String = Fields(rec("C7")(0)), decay() As String = Fields(rec("C8")(0))
         Dim kd1 As Double = Num(kd(0)), k1 As Double = Num(decay(0))
         Dim kd2, k2, conversion, mwRatio As Double

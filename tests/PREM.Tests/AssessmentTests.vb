@@ -298,4 +298,29 @@ Public Class AssessmentTests
             MainWindow.Close(form)
         End Try
     End Sub
+
+    <Fact>
+    Public Sub OlderModelsAndNewScenariosRunToo()
+        Dim form As FrmMain = MainWindow.Start()
+        Try
+            ' PWC 1.52: PRZM 5.02 reads the weather file by its full path.
+            Run(form, "Diuron", "Tomato (processing)", Sub()
+                                                           form.txtSingleRate.Text = "2"
+                                                           form.ObnPWC152.Checked = True
+                                                       End Sub)
+            Assert.Contains(File.ReadAllLines(Path.Combine("bin", "przm5.inp")), Function(l) l.EndsWith("w23232.dvf") And l.Length > "w23232.dvf".Length)
+            Assert.True(Number("EEC_summary.txt", "daily average, water column") > 0)
+
+            ' The dw_v4 scenarios run 1961 to 2014.
+            form.ObnPWC200.Checked = True
+            Using New DialogAnswers()
+                form.ChkSCNdwv4.Checked = True
+            End Using
+            Run(form, Nothing, "CA lettuce (dw_v4)", Sub() form.txtSingleRate.Text = "2")
+            Assert.Equal(19723 + 1, File.ReadAllLines("EEC_daily.txt").Length)
+            Assert.Equal("w23234.dvf", File.ReadAllLines(Path.Combine("bin", "przm5.inp"))(3))
+        Finally
+            MainWindow.Close(form)
+        End Try
+    End Sub
 End Class
