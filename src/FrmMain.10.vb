@@ -98,15 +98,7 @@ Partial Public Class FrmMain
 		Return 1
 	End Function
 	Private Sub BtnRun_Click(ByVal eventSender As System.Object, ByVal eventArgs As System.EventArgs) Handles btnRun.Click
-		If ObnPWC152.Checked Then
-			exePRZM = "PRZM502.exe"
-			exeVVWM = "VVWM102.exe"
-		Else
-			exePRZM = "PRZM508.exe"
-			exeVVWM = "VVWM1032.exe"
-		End If
-		exePFAM = "pfamfortran2.exe"
-		exePFAMpost = "pfampp1.exe"
+		SetModelNames()
 
 		If MenuModel4EEC.Checked Then
 			MsgBox("The option for EEC modeling is selected. PREM will only report EECs without registration recommendations.")
@@ -120,7 +112,6 @@ Partial Public Class FrmMain
 	Private Sub PREM_Main()
 		Dim iErr As Integer
 		Dim strCRLF As String
-		Dim rsObject As DAO.Recordset
 
 		Call PREM_Ini(False, True)
 
@@ -129,47 +120,7 @@ Partial Public Class FrmMain
 			Exit Sub
 		End If
 
-		If UsePattern = 40 Then 'PFAM
-			strWaterbody = "Rice Paddy"
-			If ChkRiceSeed.Checked() Then
-				' New Date rejects an invalid month or day. February 29 also fails because 1961 is
-				' not a leap year.
-				Dim p As Date = New Date(1961, txtMMseed.Text, txtDDseed.Text)
-				txtDD1stAPP.Text = p.Day
-				txtMM1stAPP.Text = p.Month
-			End If
-		Else
-			If ObnWaterbody_ERA.Checked() Then
-				strWaterbody = "Standard pond"
-			ElseIf ObnWaterbody_DWA.Checked() Then
-				strWaterbody = "Index Reservoir"
-			Else
-				strWaterbody = cbxReceivingWaterScenario.SelectedItem.ToString
-			End If
-		End If
-
-		' Single quotes are doubled so the scenario name stays one SQL string literal.
-		rsObject = dbase.OpenRecordset("select * from receivingwater where scenarioname ='" + strWaterbody.Replace("'", "''") + "'")
-		focSED = rsObject.Fields("FROC2").value
-		AWATER = rsObject.Fields("area").value
-		depth_0 = rsObject.Fields("depth_0").value
-		AFIELD = rsObject.Fields("afield").value
-		' For example, a stored value of 100000 becomes 10.
-		AFIELD /= 10000
-		FHL = rsObject.Fields("FHL").value
-		rsObject.Close()
-
-		If chkKD.Checked Then
-			Dim strKD As String
-			strKD = txtKD.Text
-			' The text must be "soil,water", e.g. "2.5,10". With one value values(1) does not
-			' exist, and a third value stays inside values(1), so CSng fails.
-			Dim values() As String = strKD.Split(",", 2, StringSplitOptions.RemoveEmptyEntries)
-			KDsoil = CSng(values(0))
-			KDwater = CSng(values(1))
-		End If
-
-		iErr = FillPROP() 'load chemical properties
+		iErr = PREM_Input_Stage1()
 
 		If iErr = -1 Then 'error
 			Exit Sub
@@ -281,6 +232,55 @@ L0:
 L1:			Call ExportReport3()
 		End If
 	End Sub
+	''' <summary>
+	''' The receiving water of the run and the chemical properties, for PREM_Main and RunModelsOnly.
+	''' Returns -1 when a property is missing.
+	''' </summary>
+	Private Function PREM_Input_Stage1() As Integer
+		Dim rsObject As DAO.Recordset
+
+		If UsePattern = 40 Then 'PFAM
+			strWaterbody = "Rice Paddy"
+			If ChkRiceSeed.Checked() Then
+				' New Date rejects an invalid month or day. February 29 also fails because 1961 is
+				' not a leap year.
+				Dim p As Date = New Date(1961, txtMMseed.Text, txtDDseed.Text)
+				txtDD1stAPP.Text = p.Day
+				txtMM1stAPP.Text = p.Month
+			End If
+		Else
+			If ObnWaterbody_ERA.Checked() Then
+				strWaterbody = "Standard pond"
+			ElseIf ObnWaterbody_DWA.Checked() Then
+				strWaterbody = "Index Reservoir"
+			Else
+				strWaterbody = cbxReceivingWaterScenario.SelectedItem.ToString
+			End If
+		End If
+
+		' Single quotes are doubled so the scenario name stays one SQL string literal.
+		rsObject = dbase.OpenRecordset("select * from receivingwater where scenarioname ='" + strWaterbody.Replace("'", "''") + "'")
+		focSED = rsObject.Fields("FROC2").value
+		AWATER = rsObject.Fields("area").value
+		depth_0 = rsObject.Fields("depth_0").value
+		AFIELD = rsObject.Fields("afield").value
+		' For example, a stored value of 100000 becomes 10.
+		AFIELD /= 10000
+		FHL = rsObject.Fields("FHL").value
+		rsObject.Close()
+
+		If chkKD.Checked Then
+			Dim strKD As String
+			strKD = txtKD.Text
+			' The text must be "soil,water", e.g. "2.5,10". With one value values(1) does not
+			' exist, and a third value stays inside values(1), so CSng fails.
+			Dim values() As String = strKD.Split(",", 2, StringSplitOptions.RemoveEmptyEntries)
+			KDsoil = CSng(values(0))
+			KDwater = CSng(values(1))
+		End If
+
+		Return FillPROP() 'load chemical properties
+	End Function
 	Private Sub PREM_Stage2()
 		Dim iErr As Integer
 		' blnError stays True unless every step succeeds. An early exit therefore signals failure
@@ -532,31 +532,7 @@ L1:			Call ExportReport3()
 		Dim filePRZM As String
 		filePRZM = SysFun.BINPath + "VVWM"
 
-		Dim NapFact As Single = 1.0
-
-		If UsePattern = 50 Then 'granule
-			If ChkRTU.Checked = True Then
-				'To represent drift from the application strip
-				NapFact = CSng(TxtRTUmass.Text * 0.02835 / txtSingleRate.Text * 107639 / 5337)
-				' The ratio is divided by the summed fractions and then capped at 1.
-				NapFact = NapFact / (f1t + f2t + f3t + f4t + ftIMPby)
-				NapFact = System.Math.Min(NapFact, 1.0F)
-			End If
-
-			'product label indicates that treated area <10%
-			If chkAppExtent.Checked Then
-				NapFact = NapFact * 0.759
-			End If
-		End If
-
-		' For patterns 60 and above, the user-supplied value replaces any factor computed earlier.
-		If UsePattern >= 60 And chkModifyPTA.Checked = True Then
-			NapFact = txtModifyPTA.Text
-		End If
-
-		If UsePattern = 85 Then
-			NapFact = NapFact * 0.05
-		End If
+		Dim NapFact As Single = NapFactor()
 
 		If strEECMA = vbNullString Then
 			strEECMA = "1,4,21,60,365,-1"
@@ -658,6 +634,38 @@ L1:			Call ExportReport3()
 		pgbVFSMOD.Visible = False
 
 		Return 1
+	End Function
+	''' <summary>
+	''' The factor on the label rate: the ready-to-use mass and the application extent of granules
+	''' (pattern 50), the fractional treated area (60 and above) and 0.05 for pattern 85.
+	''' </summary>
+	Private Function NapFactor() As Single
+		Dim NapFact As Single = 1.0
+
+		If UsePattern = 50 Then 'granule
+			If ChkRTU.Checked = True Then
+				'To represent drift from the application strip
+				NapFact = CSng(TxtRTUmass.Text * 0.02835 / txtSingleRate.Text * 107639 / 5337)
+				' The ratio is divided by the summed fractions and then capped at 1.
+				NapFact = NapFact / (f1t + f2t + f3t + f4t + ftIMPby)
+				NapFact = System.Math.Min(NapFact, 1.0F)
+			End If
+
+			'product label indicates that treated area <10%
+			If chkAppExtent.Checked Then
+				NapFact = NapFact * 0.759
+			End If
+		End If
+
+		' For patterns 60 and above, the user-supplied value replaces any factor computed earlier.
+		If UsePattern >= 60 And chkModifyPTA.Checked = True Then
+			NapFact = txtModifyPTA.Text
+		End If
+
+		If UsePattern = 85 Then
+			NapFact = NapFact * 0.05
+		End If
+		Return NapFact
 	End Function
 	Private Function VVWM_PostProcessing(CONC(,,) As Double, strMAs() As String) As Single(,,)
 		Dim y As Single(,,)

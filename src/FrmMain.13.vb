@@ -56,26 +56,6 @@ Partial Public Class FrmMain
         VVWM_ReadResults(CONC, iDeg, strOutFile)
     End Sub
 
-    ''' <summary>
-    ''' The factor on the label rate: the ready-to-use mass and the application extent of granules
-    ''' (pattern 50), the fractional treated area (60 and above) and 0.05 for pattern 85, as the
-    ''' application-window run takes it.
-    ''' </summary>
-    Private Function NapFactor() As Single
-        Dim NapFact As Single = 1.0
-        If UsePattern = 50 Then
-            If ChkRTU.Checked = True Then
-                NapFact = CSng(TxtRTUmass.Text * 0.02835 / txtSingleRate.Text * 107639 / 5337)
-                NapFact = NapFact / (f1t + f2t + f3t + f4t + ftIMPby)
-                NapFact = System.Math.Min(NapFact, 1.0F)
-            End If
-            If chkAppExtent.Checked Then NapFact = NapFact * 0.759
-        End If
-        If UsePattern >= 60 And chkModifyPTA.Checked = True Then NapFact = txtModifyPTA.Text
-        If UsePattern = 85 Then NapFact = NapFact * 0.05
-        Return NapFact
-    End Function
-
     ''' <summary>VVWM's daily parent (and degradate iDeg) concentrations, µg/L, into CONC.</summary>
     Private Sub VVWM_ReadResults(ByVal CONC(,,) As Double, ByVal iDeg As Integer, ByVal resVVWM As String)
         Dim sVal(,) As Double = SysFun.ReadVVWMResults(resVVWM & "_Pday.txt", "parent", DAYS)
@@ -128,10 +108,7 @@ Partial Public Class FrmMain
     Private Sub WritePRZMINP_C2_4RainLimit(ByVal AppData(,) As Single, ByVal sw As StreamWriter, ByVal strScenario As String, ByVal UseRateAdj As Single, ByVal nYearDigits As Integer)
         Dim RainWindow As Integer = CInt(TxtRainWindow.Text)
         Dim MaxDelay As Integer = If(UseInterval > 0, UseInterval, 30)
-        Dim Rain As New List(Of Single)
-        For Each strLine As String In File.ReadAllLines(BINPath & PRZMMetFile)
-            If strLine.Trim <> "" Then Rain.Add(CSng(strLine.Split(New Char() {" "c}, StringSplitOptions.RemoveEmptyEntries)(1)))
-        Next
+        Dim Rain() As Single = MetRain()
         Dim Day0 As New Date(1961, 1, 1)
         For iYear As Integer = 0 To CInt(Math.Floor(YEARS / UseInterval_YEAR)) - 1
             For i As Integer = 1 To UseApps
@@ -139,7 +116,7 @@ Partial Public Class FrmMain
                 For iDelay As Integer = 0 To MaxDelay
                     Dim iDay As Integer = CInt((mDate.AddDays(iDelay) - Day0).TotalDays)
                     Dim blnDry As Boolean = True
-                    For j As Integer = iDay To Math.Min(iDay + RainWindow - 1, Rain.Count - 1)
+                    For j As Integer = iDay + 1 To Math.Min(iDay + RainWindow, Rain.Length - 1)
                         If Rain(j) > 0 Then blnDry = False
                     Next
                     If blnDry Then
@@ -151,6 +128,15 @@ Partial Public Class FrmMain
             Next
         Next
     End Sub
+
+    ''' <summary>The daily rain (cm) of the weather file, the first day at index 1.</summary>
+    Private Function MetRain() As Single()
+        Dim Rain As New List(Of Single) From {0}
+        For Each strLine As String In File.ReadAllLines(BINPath & PRZMMetFile)
+            If strLine.Trim <> "" Then Rain.Add(CSng(strLine.Split(New Char() {" "c}, StringSplitOptions.RemoveEmptyEntries)(1)))
+        Next
+        Return Rain.ToArray()
+    End Function
 
     Private Function AppDate(ByVal AppData(,) As Single, ByVal i As Integer, ByVal iYear As Integer) As Date
         Return New Date(START_YEAR + iYear * UseInterval_YEAR, CInt(AppData(i, 2)), CInt(AppData(i, 1)))
@@ -200,28 +186,7 @@ Partial Public Class FrmMain
             MsgBox("No modeling is needed for LOW-RISK use patterns.")
             Exit Sub
         End If
-        If UsePattern = 40 Then
-            strWaterbody = "Rice Paddy"
-        ElseIf ObnWaterbody_ERA.Checked Then
-            strWaterbody = "Standard pond"
-        ElseIf ObnWaterbody_DWA.Checked Then
-            strWaterbody = "Index Reservoir"
-        Else
-            strWaterbody = cbxReceivingWaterScenario.SelectedItem.ToString
-        End If
-        Dim rs As DAO.Recordset = OpenReceivingWater(strWaterbody)
-        focSED = rs.Fields("FROC2").Value
-        AWATER = rs.Fields("area").Value
-        depth_0 = rs.Fields("depth_0").Value
-        AFIELD = rs.Fields("afield").Value / 10000
-        FHL = rs.Fields("FHL").Value
-        rs.Close()
-        If chkKD.Checked Then
-            Dim values() As String = txtKD.Text.Split(",", 2, StringSplitOptions.RemoveEmptyEntries)
-            KDsoil = CSng(values(0))
-            KDwater = CSng(values(1))
-        End If
-        If FillPROP() = -1 Then Exit Sub
+        If PREM_Input_Stage1() = -1 Then Exit Sub
 
         btnRun.Enabled = False
         PREM_Stage2()
@@ -233,7 +198,7 @@ Partial Public Class FrmMain
         End If
     End Sub
 
-    ''' <summary>The models of the chosen PWC version, as BtnRun_Click names them.</summary>
+    ''' <summary>The models of the chosen PWC version.</summary>
     Private Sub SetModelNames()
         If ObnPWC152.Checked Then
             exePRZM = "PRZM502.exe"
@@ -246,11 +211,6 @@ Partial Public Class FrmMain
         exePFAMpost = "pfampp1.exe"
     End Sub
 
-    Private Function OpenReceivingWater(ByVal strName As String) As DAO.Recordset
-        Dim qdf As DAO.QueryDef = dbase.CreateQueryDef("", "PARAMETERS [pScenario] Text ( 255 ); select * from receivingwater where scenarioname = [pScenario]")
-        qdf.Parameters("pScenario").Value = strName
-        Return qdf.OpenRecordset()
-    End Function
 #End Region
 
 #Region "PFAM (rice)"
@@ -472,13 +432,7 @@ Partial Public Class FrmMain
                 MsgBox("Unknown NPART!")
         End Select
 
-        Dim TEMP(DAYS) As Single
-        Dim i As Integer = 1
-        For Each tstr As String In File.ReadAllLines(BINPath & PRZMMetFile)
-            If i > DAYS Then Exit For
-            TEMP(i) = CSng(tstr.Split(New Char() {" "c}, 5, StringSplitOptions.RemoveEmptyEntries)(1))
-            i += 1
-        Next
+        Dim TEMP() As Single = MetRain()
 
         File.WriteAllLines(Path.Combine(strInputs, "vfsm.ikw"), {"title", CStr(FieldWidth), BufferWidth & " " & Int(BufferWidth * 1.83) & " 0.5 0.5 350 3 1 1", "1", BufferWidth & " " & ponding & " " & SLP / 100, "1"})
         File.WriteAllLines(Path.Combine(strInputs, "vfsm.iwq"), {"0"})

@@ -12,7 +12,6 @@ Partial Public Class FrmMain
         strCompileMode = "Public"
         strPREM = "Pesticide Registration Evaluation Model (PREM) For Surface Water Protection"
         Version = "5.0"
-        SetModelNames()
         APPPath = My.Computer.FileSystem.CurrentDirectory & "\"
         SysFun.BINPath = APPPath & "bin\"
 
