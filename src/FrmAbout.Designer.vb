@@ -232,7 +232,6 @@ Partial Class FrmAbout
         'ChkVFS
         '
         Me.ChkVFS.AutoSize = True
-        Me.ChkVFS.Enabled = False
         Me.ChkVFS.Location = New System.Drawing.Point(13, 135)
         Me.ChkVFS.Margin = New System.Windows.Forms.Padding(4, 4, 4, 4)
         Me.ChkVFS.Name = "ChkVFS"
@@ -244,7 +243,6 @@ Partial Class FrmAbout
         'ChkEPI
         '
         Me.ChkEPI.AutoSize = True
-        Me.ChkEPI.Enabled = False
         Me.ChkEPI.Location = New System.Drawing.Point(13, 98)
         Me.ChkEPI.Margin = New System.Windows.Forms.Padding(4, 4, 4, 4)
         Me.ChkEPI.Name = "ChkEPI"
@@ -275,7 +273,6 @@ Partial Class FrmAbout
         'ChkBLM
         '
         Me.ChkBLM.AutoSize = True
-        Me.ChkBLM.Enabled = False
         Me.ChkBLM.Location = New System.Drawing.Point(13, 62)
         Me.ChkBLM.Margin = New System.Windows.Forms.Padding(4, 4, 4, 4)
         Me.ChkBLM.Name = "ChkBLM"

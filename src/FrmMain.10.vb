@@ -232,6 +232,16 @@ L0:
 L1:			Call ExportReport3()
 		End If
 	End Sub
+	''' <summary>With rice seed treatment, the seeding date becomes the first application.</summary>
+	Private Sub TakeSeedDate()
+		If UsePattern = 40 And ChkRiceSeed.Checked() Then
+			' New Date rejects an invalid month or day. February 29 also fails because 1961 is
+			' not a leap year.
+			Dim p As Date = New Date(1961, txtMMseed.Text, txtDDseed.Text)
+			txtDD1stAPP.Text = p.Day
+			txtMM1stAPP.Text = p.Month
+		End If
+	End Sub
 	''' <summary>
 	''' The receiving water of the run and the chemical properties, for PREM_Main and RunModelsOnly.
 	''' Returns -1 when a property is missing.
@@ -241,13 +251,7 @@ L1:			Call ExportReport3()
 
 		If UsePattern = 40 Then 'PFAM
 			strWaterbody = "Rice Paddy"
-			If ChkRiceSeed.Checked() Then
-				' New Date rejects an invalid month or day. February 29 also fails because 1961 is
-				' not a leap year.
-				Dim p As Date = New Date(1961, txtMMseed.Text, txtDDseed.Text)
-				txtDD1stAPP.Text = p.Day
-				txtMM1stAPP.Text = p.Month
-			End If
+			TakeSeedDate()
 		Else
 			If ObnWaterbody_ERA.Checked() Then
 				strWaterbody = "Standard pond"

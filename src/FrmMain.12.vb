@@ -368,6 +368,7 @@ Partial Public Class FrmMain
 
         ' The controls are reset to the crop layout; each Case changes only what differs.
         lblAPPS.Text = "Max. number of applications per year:"
+        obnUseRate.Checked = True
         obnUseConc.Enabled = False
         txtUseConc.Enabled = False
         lblHolding.Enabled = False
@@ -378,7 +379,6 @@ Partial Public Class FrmMain
         Dim msg As String = "The date of the first application should be determined based on the label information and the modeling scenario. "
         Select Case UsePattern
             Case 20
-                TclApplication.SelectedTab = tpgDtD
                 msg = Nothing
             Case 30
                 cbxDrift.SelectedIndex = 3
@@ -402,7 +402,6 @@ Partial Public Class FrmMain
                 cbxDrift.SelectedIndex = 3
                 msg &= "The default value is set as Jan 1. Please revise it as needed."
             Case Else
-                obnUseRate.Checked = True
                 msg &= "The following crop calendar may be helpful for this purpose:" & vbCr & vbCr
                 msg &= "Emergence (dd-mm): " & EMD & "-" & EMM & vbCr
                 msg &= "Maturation (dd-mm): " & MAD & "-" & MAM & vbCr
@@ -589,6 +588,7 @@ Partial Public Class FrmMain
             MsgBox("Please specify the chemical and the use pattern first.")
             Exit Sub
         End If
+        TakeSeedDate()
         Dim PROP() As Single = GetPROP(CHEMNAME_P, 0)
         If PROP Is Nothing Then Exit Sub
         If PREM_Input_Stage2() = -1 Then Exit Sub

@@ -409,7 +409,7 @@ Partial Public Class FrmMain
 
     ''' <summary>
     ''' For each day with runoff, writes the VFSMOD inputs in strPathVFS\inputs, runs vfsm.exe there
-    ''' and appends "day,Qin(m3),Ein(kg),dQ,dE" (dQ, dE in percent passing) to strCSV.
+    ''' and appends "day,Qin(m3),Ein(kg),dQ,dE" (dQ, dE in percent removed by the strip) to strCSV.
     ''' </summary>
     Private Sub VFSHYDrun(ByVal strCSV As String)
         Dim strInputs As String = Path.Combine(strPathVFS, "inputs")
@@ -478,7 +478,7 @@ Partial Public Class FrmMain
             My.Computer.FileSystem.CurrentDirectory = APPPath
 
             ' The performance indicators stand at fixed offsets after their header: inflow (13),
-            ' outflow (16), sediment in (19) and out (23).
+            ' runoff taken in by the strip (16), sediment in (19) and trapped (23).
             Dim osp() As String = File.ReadAllLines(Path.Combine(strPathVFS, "outputs", "vfsm.osp"))
             Dim h As Integer = Array.IndexOf(osp, "       Summary of Buffer Performance Indicators:")
             If h >= 0 Then

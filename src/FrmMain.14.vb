@@ -112,21 +112,22 @@ Partial Public Class FrmMain
     ''' </summary>
     Private Sub CbxChemname_SelectedIndexChanged(ByVal sender As Object, ByVal e As EventArgs) Handles cbxChemname.SelectedIndexChanged
         If cbxChemname.SelectedItem Is Nothing Then Exit Sub
-        CHEMNAME_P = cbxChemname.SelectedItem.ToString
         Dim rs As DAO.Recordset
-        If CHEMNAME_P = "Add a new chemical..." Then
-            CHEMNAME_P = InputBox("Chemical Name = ", "Add a new chemical to the database")
-            If CHEMNAME_P.Length = 0 Then Exit Sub
-            If CHEMNAME_P.IndexOf(" ") > -1 Or CHEMNAME_P.IndexOf(",") > -1 Then
+        If cbxChemname.SelectedItem.ToString = "Add a new chemical..." Then
+            ' The typed name becomes the chosen chemical only once it is added.
+            Dim name As String = InputBox("Chemical Name = ", "Add a new chemical to the database")
+            If name.Length = 0 Then Exit Sub
+            If name.IndexOf(" ") > -1 Or name.IndexOf(",") > -1 Then
                 MsgBox("Space and comma are not suggested in chemical name.")
                 Exit Sub
             End If
             For Each strline As String In cbxChemname.Items
-                If CHEMNAME_P = strline Then
-                    MsgBox("The chemical name of " & CHEMNAME_P & " exists in the database.")
+                If name = strline Then
+                    MsgBox("The chemical name of " & name & " exists in the database.")
                     Exit Sub
                 End If
             Next
+            CHEMNAME_P = name
             rs = dbase.OpenRecordset("chemprop", DAO.RecordsetTypeEnum.dbOpenDynaset)
             rs.AddNew()
             rs.Fields("CHEMNAME").Value = CHEMNAME_P
@@ -138,6 +139,7 @@ Partial Public Class FrmMain
             Exit Sub
         End If
 
+        CHEMNAME_P = cbxChemname.SelectedItem.ToString
         rs = OpenChemprop(CHEMNAME_P)
         DgvInputs.Rows.Clear()
         For i As Integer = 1 To nPROPinDB

@@ -44,9 +44,9 @@ Module Program
             osp.Add("")
         Next
         osp(2 + 13) = inv(inflow) & "  m3      runoff inflow"
-        osp(2 + 16) = inv(outflow) & "  m3      runoff outflow"
+        osp(2 + 16) = inv(inflow + rain - outflow) & "  m3      runoff taken in by the strip"
         osp(2 + 19) = inv(sedimentIn) & "  kg      sediment inflow"
-        osp(2 + 23) = inv(sedimentOut) & "  kg      sediment outflow"
+        osp(2 + 23) = inv(sedimentIn - sedimentOut) & "  kg      sediment trapped"
         Directory.CreateDirectory(Path.GetDirectoryName(Path.GetFullPath(LocalPath(files("osp")))))
         WriteLines(files("osp"), osp)
     End Sub

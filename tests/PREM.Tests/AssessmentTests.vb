@@ -20,18 +20,15 @@ Public Class AssessmentTests
         Return CDbl(line.Split("|"c)(0))
     End Function
 
-    ''' <summary>Points About's user-model tab at the stand-in's folder under models.</summary>
-    Private Shared Sub UseModel(check As CheckBox, box As TextBox, folder As String)
-        Dim about As FrmAbout = Forms.FrmAbout
-        Using New DialogAnswers()
-            WhileShown(about, Sub()
-                                  check.Checked = True
-                                  box.Text = Path.Combine(AppDomain.CurrentDomain.BaseDirectory, "models", folder)
-                                  Press(about.BtnUpdate)
-                              End Sub)
-            PREM.My.MyProject.Forms.FrmMain.AboutToolStripMenuItem.PerformClick()
-        End Using
-    End Sub
+    ''' <summary>The stand-in's folder under models.</summary>
+    Private Shared Function Models(folder As String) As String
+        Return Path.Combine(AppDomain.CurrentDomain.BaseDirectory, "models", folder)
+    End Function
+
+    ''' <summary>The first column of a daily file, after its header line.</summary>
+    Private Shared Function Daily(file As String) As Double()
+        Return IO.File.ReadAllLines(file).Skip(1).Select(Function(l) CDbl(l.Split(New Char() {" "c}, StringSplitOptions.RemoveEmptyEntries)(0))).ToArray()
+    End Function
 
     <Fact>
     Public Sub AgriculturalUseGivesItsRiskQuotientsAndChart()
@@ -160,7 +157,7 @@ Public Class AssessmentTests
     Public Sub FilterStripReducesWhatReachesTheWater()
         Dim form As FrmMain = MainWindow.Start()
         Try
-            UseModel(Forms.FrmAbout.ChkVFS, Forms.FrmAbout.TxtVFS, "VFSMOD")
+            UseModel(Forms.FrmAbout.ChkVFS, Forms.FrmAbout.TxtVFS, Models("VFSMOD"))
             Using answers As New DialogAnswers()
                 form.MenuViewVFSsum.PerformClick()
                 Assert.StartsWith("VFS modeling results are not yet available", answers.Texts.Single())
@@ -181,6 +178,11 @@ Public Class AssessmentTests
             Dim first() As String = File.ReadAllLines(Path.Combine("bin", "CAlettuce_30.vfsmod"))(1).Split(","c)
             Dim day() As String = zts(CInt(first(0)) + 2).Split(New Char() {" "c}, StringSplitOptions.RemoveEmptyEntries)
             Assert.Equal((1 - CDbl(first(3)) / 100) * CDbl(first(1)) / 10 / 100, CDbl(day(3)), 4)
+
+            ' A wider strip lets less through.
+            Dim eec As Double = Number("EEC_summary.txt", "daily average, water column")
+            Run(form, Nothing, Nothing, Sub() form.txtVL.Text = "60")
+            Assert.True(Number("EEC_summary.txt", "daily average, water column") < eec)
         Finally
             MainWindow.Close(form)
         End Try
@@ -194,7 +196,8 @@ Public Class AssessmentTests
                                                            form.txtSingleRate.Text = "2"
                                                            form.CheckBox1.Checked = True
                                                        End Sub)
-            Assert.Contains("1-in-10-year", File.ReadAllText("EEC_summary.txt"))
+            ' The last of the 21 runs moves the applications a day before the window's 1 April.
+            Assert.Contains(File.ReadAllLines(Path.Combine("bin", "przm5.inp")), Function(l) l.StartsWith("31,3,1961,"))
             Assert.True(File.Exists("PREM.txt"))
         Finally
             MainWindow.Close(form)
@@ -223,13 +226,16 @@ Public Class AssessmentTests
     Public Sub BlmScalesByTheFinalAcuteValue()
         Dim form As FrmMain = MainWindow.Start()
         Try
-            UseModel(Forms.FrmAbout.ChkBLM, Forms.FrmAbout.TxtBLM, "BLM")
+            UseModel(Forms.FrmAbout.ChkBLM, Forms.FrmAbout.TxtBLM, Models("BLM"))
             Run(form, "Diuron", "Almonds and stone fruit (orchard)", Sub()
                                                                            form.txtSingleRate.Text = "1"
                                                                            form.ChkBLM.Checked = True
                                                                        End Sub)
-            ' BLM takes the daily peak, scaled by the ecoregion's final acute value.
-            Assert.Contains("daily peak, water column (ppb)", File.ReadAllText("EEC_summary.txt"))
+            ' The daily toxic units are the EECs over the weather station's final acute value.
+            Dim eec() As Double = Daily("EEC_daily.txt"), tu() As Double = Daily("RQ_daily.txt")
+            Dim day As Integer = Array.IndexOf(eec, eec.Max())
+            Dim fav() As Single = SysFun.BLMFAV(Path.Combine("bin", "w23232.dvf"), eec.Length)
+            Assert.InRange(tu(day) / (eec(day) / fav(day + 1)), 0.99, 1.01)
         Finally
             MainWindow.Close(form)
         End Try
@@ -283,17 +289,16 @@ Public Class AssessmentTests
         Dim form As FrmMain = MainWindow.Start()
         Try
             Assert.False(form.BtnHENRY.Enabled)
-            UseModel(Forms.FrmAbout.ChkEPI, Forms.FrmAbout.TxtEPI, "EPISuite")
+            UseModel(Forms.FrmAbout.ChkEPI, Forms.FrmAbout.TxtEPI, Models("EPISuite"))
             Assert.True(form.BtnHENRY.Enabled)
             Dim henry As FrmHENRY = Forms.FrmHENRY
+            Dim running = Function() Directory.GetDirectories("/proc").Where(Function(d) File.Exists(Path.Combine(d, "cmdline")) AndAlso File.ReadAllText(Path.Combine(d, "cmdline")).Contains("HENRYNT.exe")).ToList()
+            Dim before = running()
             WhileShown(henry, Sub() Press(henry.BtnHenryWin))
             Press(form.BtnHENRY)
-            ' The tool runs as its own process from that folder.
-            Dim started = Directory.GetDirectories("/proc").Where(Function(d) File.Exists(Path.Combine(d, "cmdline")) AndAlso File.ReadAllText(Path.Combine(d, "cmdline")).Contains("HENRYNT.exe")).ToList()
-            Assert.NotEmpty(started)
-            For Each d As String In started
-                Process.GetProcessById(CInt(Path.GetFileName(d))).Kill()
-            Next
+            ' The tool runs as its own process from that folder; only that one is ended.
+            Dim started As String = running().Except(before).Single()
+            Process.GetProcessById(CInt(Path.GetFileName(started))).Kill()
         Finally
             MainWindow.Close(form)
         End Try

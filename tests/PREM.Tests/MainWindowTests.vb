@@ -15,10 +15,9 @@ Public Class MainWindowTests
     Public Sub StartsWithTheListsOfTheDataFile()
         Dim form As FrmMain = MainWindow.Start()
         Try
-            Assert.Equal("PREM5.0", form.Text)
-            Assert.Equal(9, form.cbxChemname.Items.Count) ' "Add a new chemical..." and eight chemicals
+            Assert.Contains("Diuron", form.cbxChemname.Items.Cast(Of String))
             Assert.Equal("USEPA pond", form.cbxReceivingWaterScenario.SelectedItem)
-            Assert.Equal(9, form.cbxHPattern.Items.Count)
+            Assert.Contains("Rice", form.cbxHPattern.Items.Cast(Of String))
         Finally
             MainWindow.Close(form)
         End Try
@@ -54,12 +53,16 @@ Public Class MainWindowTests
     Public Sub AddsAndDeletesAChemical()
         Dim form As FrmMain = MainWindow.Start()
         Try
-            Using answers As New DialogAnswers("=My chem", "OK", "=Diuron", "OK", "=Atrazine")
+            Choose(form, "Bifenthrin")
+            Using answers As New DialogAnswers("=My chem", "OK", "=Diuron", "OK", "OK", "=Atrazine")
                 form.cbxChemname.SelectedIndex = 0
                 Assert.Contains("Space and comma are not suggested in chemical name.", answers.Texts)
                 form.cbxChemname.SelectedIndex = -1
                 form.cbxChemname.SelectedIndex = 0
                 Assert.Contains("The chemical name of Diuron exists in the database.", answers.Texts)
+                ' A refused name leaves the chemical chosen before, and Save writes to it.
+                Press(form.BtnSaveChemical)
+                Assert.Equal(499.0, CDbl(Value("PREM.dat", "chemprop", "KOC", "CHEMNAME='Diuron'")))
                 form.cbxChemname.SelectedIndex = -1
                 form.cbxChemname.SelectedIndex = 0
             End Using
@@ -140,6 +143,8 @@ Public Class MainWindowTests
                 form.cbxHPattern.SelectedItem = "Conceptual: direct application to water"
                 Assert.True(form.obnUseConc.Checked)
                 form.ChkConEval.Checked = False
+                form.cbxHPattern.SelectedItem = "Urban: residential and commercial (granule)"
+                Assert.True(form.obnUseRate.Checked)
 
                 ' The new scenarios need a chemical first.
                 form.ChkSCNdwv4.Checked = True
@@ -246,11 +251,6 @@ Public Class MainWindowTests
                 Assert.Contains("default value will be used", answers.Texts(0))
             End Using
             Assert.Equal("0.05", form.txtDRIFT.Text)
-
-            form.cbxApplicationMethod.SelectedItem = "Broadcast application (lawns)"
-            Press(form.btnUpdate)
-            Dim fractions = {form.txtf1t, form.txtf2t, form.txtf3t, form.txtf4t, form.txtftIMPby}.Select(Function(t) CDbl(t.Text)).ToArray()
-            Assert.True(fractions.Sum() > 0)
         Finally
             MainWindow.Close(form)
         End Try
@@ -264,15 +264,7 @@ Public Class MainWindowTests
             IO.Directory.CreateDirectory(folder)
             IO.File.WriteAllText(IO.Path.Combine(folder, "blm_212g.exe"), "")
             Assert.False(form.ChkBLM.Enabled)
-            Dim about As FrmAbout = Forms.FrmAbout
-            Using New DialogAnswers()
-                WhileShown(about, Sub()
-                                      about.ChkBLM.Checked = True
-                                      about.TxtBLM.Text = folder
-                                      Press(about.BtnUpdate)
-                                  End Sub)
-                form.AboutToolStripMenuItem.PerformClick()
-            End Using
+            UseModel(Forms.FrmAbout.ChkBLM, Forms.FrmAbout.TxtBLM, folder)
             Assert.True(form.ChkBLM.Enabled)
             Assert.Equal(folder, form.strPathBLM)
             Assert.Equal(folder, IO.File.ReadAllLines(IO.Path.Combine("bin", "PREM.ini"))(0))

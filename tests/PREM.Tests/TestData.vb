@@ -113,4 +113,23 @@ Public Module UserActions
         End While
         button.PerformClick()
     End Sub
+
+    ''' <summary>
+    ''' Ticks a user model in About's "Other models" tab and gives its folder, only where a user
+    ''' can, then presses Update; fails when the box cannot be ticked.
+    ''' </summary>
+    Public Sub UseModel(check As CheckBox, box As TextBox, folder As String)
+        Dim about As FrmAbout = MainWindow.Forms.FrmAbout
+        Dim ticked As Boolean
+        Using New DialogAnswers()
+            WhileShown(about, Sub()
+                                  ticked = check.Enabled
+                                  If check.Enabled Then check.Checked = True
+                                  If box.Enabled Then box.Text = folder
+                                  Press(about.BtnUpdate)
+                              End Sub)
+            MainWindow.Forms.FrmMain.AboutToolStripMenuItem.PerformClick()
+        End Using
+        Assert.True(ticked, check.Text & " cannot be ticked")
+    End Sub
 End Module

@@ -1,4 +1,5 @@
--- Daily weather in PRZM's .dvf layout, made by the build: " MMDDYY" and ten 10-wide fields
+-- Daily weather in PRZM's .dvf layout, made by the build, 106 characters a line: " MMDDYY",
+-- nine 10-wide fields and a 9-wide last one
 -- (precipitation cm, pan evaporation cm, mean temperature C, wind cm/s, solar radiation ly,
 -- maximum and minimum temperature C, relative humidity %, dew point C, 30-day mean temperature C)
 -- for each day from 1961-01-01 to the end of @last, with Windows line ends. A Mediterranean
@@ -18,7 +19,7 @@ v AS (
          CASE WHEN u1 < 0.02 + 0.26 * max(0, cos(season)) THEN -1.0 * ln(max(u2, 0.001)) ELSE 0 END AS prcp,
          11 - 8 * cos(season) + 4 * (u3 - 0.5) AS temp, u3
   FROM w)
-SELECT printf(' %s%10.2f%10.2f%10.1f%10.1f%10.1f%10.1f%10.1f%10.1f%10.1f%10.1f',
+SELECT printf(' %s%10.2f%10.2f%10.1f%10.1f%10.1f%10.1f%10.1f%10.1f%10.1f%9.1f',
               strftime('%m%d', day) || substr(strftime('%Y', day), 3, 2), prcp, max(0.05, 0.3 + 0.025 * temp - 0.2 * (prcp > 0)),
               temp, 200 + 150 * u3, 350 + 250 * (temp - 3) / 16 - 120 * (prcp > 0),
               temp + 7, temp - 7, 55 + 30 * (prcp > 0), temp - 5, 11 - 8 * cos(2 * pi() * (strftime('%j', day) - 30) / 365.25))
