@@ -15,7 +15,7 @@ Public Class FrmHENRY
             Dim Msg As String = "Another copy of HenryWin is running."
             MsgBox(Msg)
         Else
-            Dim pHENRY As New System.Diagnostics.Process
+            Using pHENRY As New System.Diagnostics.Process
 
             pHENRY.StartInfo.WorkingDirectory = FrmMain.strPathEPI
             pHENRY.StartInfo.FileName = Path.Combine(FrmMain.strPathEPI, ModuleName & ".exe")
@@ -24,6 +24,7 @@ Public Class FrmHENRY
             ' the tool's current folder.
             pHENRY.StartInfo.UseShellExecute = False
             pHENRY.Start() ' Starts the whole exe file
+            End Using
 
         End If
     End Sub
