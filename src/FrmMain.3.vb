@@ -49,6 +49,10 @@ Partial Public Class FrmMain
         If txtMA_benthic.Text = Nothing Then
             intTESTDbenthic = intTESTDwater
         Else
+            If Not IsNumeric(txtMA_benthic.Text) Then
+                MsgBox("Specify test periods (day)")
+                Exit Sub
+            End If
             intTESTDbenthic = txtMA_benthic.Text
         End If
 
@@ -68,6 +72,10 @@ Partial Public Class FrmMain
         If TxtToxC_benthic.Text = Nothing Then
             sngTOXCSED = sngTOXC
         Else
+            If Not IsNumeric(TxtToxC_benthic.Text) Then
+                MsgBox("Specify chronic toxicity values (ppb)")
+                Exit Sub
+            End If
             sngTOXCSED = CSng(TxtToxC_benthic.Text)
             ' The benthic value is divided by the factor for the selected unit. Index 0, or no
             ' selection (-1), leaves it as entered.
@@ -323,6 +331,11 @@ Partial Public Class FrmMain
         txtMM1stAPP.Enabled = Not ChkRiceSeed.Checked
 
         If ChkRiceSeed.Checked Then
+            If Not IsNumeric(txtApps.Text) Then
+                MsgBox("Specify the number of applications per year/season.")
+                ChkRiceSeed.Checked = False
+                Exit Sub
+            End If
             UseApps = CInt(txtApps.Text)
             If UseApps > 1 Then
                 Dim strMessage As String
