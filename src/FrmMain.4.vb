@@ -49,6 +49,7 @@ Partial Public Class FrmMain
         strVersion = Nothing
 
         Dim objreader As New StreamReader(InputFile)
+        Try
         Do While Not objreader.EndOfStream
             fileReader = objreader.ReadLine()
             ' Sections are found by exact, case-sensitive header lines. Lines matching no header
@@ -83,6 +84,7 @@ Partial Public Class FrmMain
                     msgtx = msgtx & "Please prepare modeling input data for this chemical."
                     MsgBox(msgtx)
                     objreader.Close()
+                    strModelStatus = "Normal"
                     Exit Sub
                 End If
             ElseIf fileReader = "[Scenario]" Then
@@ -93,6 +95,8 @@ Partial Public Class FrmMain
                 'PRZM scenario
                 If fileReader.Substring(fileReader.Length - 7, 7) = "(dw_v4)" Then
                     ChkSCNdwv4.Checked = True
+                Else
+                    ChkSCNdwv4.Checked = False
                 End If
                 Dim MaxIndex As Integer = Index2UsePattern.GetUpperBound(0)
                 Dim Index As Integer
@@ -167,6 +171,7 @@ Partial Public Class FrmMain
                         If fileReader < 0 Then
                             Chkf3_DtD.Checked = True
                         Else
+                            Chkf3_DtD.Checked = False
                             txtf3_DtD.Text = fileReader
                         End If
                         fileReader = objreader.ReadLine().Split(vbTab)(0)
@@ -355,7 +360,9 @@ Partial Public Class FrmMain
                 End If
             End If
         Loop
-        objreader.Close()
+        Finally
+            objreader.Close()
+        End Try
         ' Sections missing from the file leave the description, chemical or date blank in this
         ' message.
         If blnPopup Then
