@@ -43,6 +43,7 @@ Partial Public Class FrmMain
 
         'Create a file to write to.
         Dim Writer2 As New System.IO.StreamWriter(sTempPath & sTempFileName)
+        Try
         Dim strContent As String = Nothing
         Writer2.WriteLine(strPREM)
         Writer2.WriteLine("Modeling Input/Output Data Summary")
@@ -359,7 +360,9 @@ Partial Public Class FrmMain
         End If
 
         ' The writer is closed before Notepad opens the file, so all lines are flushed by then.
-        Writer2.Close()
+        Finally
+            Writer2.Close()
+        End Try
         Writer2 = Nothing
         reportID2 = Process.Start(BINPath & "notepad.exe", """" & sTempPath & sTempFileName & """").Id
 
