@@ -35,9 +35,9 @@ Partial Public Class FrmMain
             HL1 = SPHOT
             HL2 = degSPHOT
         End If
-        Dim srScn As New StreamReader(SysFun.BINPath & strScenario)
+        Using srScn As New StreamReader(SysFun.BINPath & strScenario)
         ' False means any existing przm5.inp is overwritten, not appended to.
-        Dim sw As New StreamWriter(SysFun.BINPath & "przm5.inp", False)
+        Using sw As New StreamWriter(SysFun.BINPath & "przm5.inp", False)
         Dim strLine As String
         Dim strTemp() As String
         Dim iYear, iApp, NCPDS, IRTYPE, IRFLAG, ITEMPFLAG, ITHERMFLAG, DSP, NCHEM, i, j, NPLOTS, FILTRA, CropID, INICRP, IPSCND As Integer
@@ -429,5 +429,7 @@ Partial Public Class FrmMain
         If blnVFS Then sw.WriteLine("SWTR,0,TSUM,   0,  20,    0.5")
         srScn.Close()
         sw.Close()
+        End Using
+        End Using
     End Sub
 End Class
