@@ -53,8 +53,8 @@ Partial Public Class FrmMain
             DegHalfLife = DegSPHOT
         End If
 
-        Dim SR As New StreamReader(SysFun.BINPath & strScenario)
-        Dim SW As New StreamWriter(SysFun.BINPath & "przm5.inp", False)
+        Using SR As New StreamReader(SysFun.BINPath & strScenario)
+        Using SW As New StreamWriter(SysFun.BINPath & "przm5.inp", False)
         Dim strLine As String
         Dim strArr() As String
         Dim iYear, iApp, nCropPeriods, IrrType, IrrFlag, Dispersion, nChem, iCount, iIndex, nOutput As Integer
@@ -491,6 +491,8 @@ Partial Public Class FrmMain
         If blnVFS Then SW.WriteLine("SWTR,0,TSUM,   0,  20,    0.5")
         SR.Close()
         SW.Close()
+        End Using
+        End Using
     End Sub
 
 #End Region
