@@ -331,6 +331,7 @@ Partial Public Class FrmMain
         Dim strOut As String
         Dim stream As StreamWriter
         stream = New StreamWriter(BINPath & "vvwmTransfer.txt", False)
+        Try
 
         stream.WriteLine("PRZM5") 'model name
         stream.WriteLine(CHEMNAME_P) 'chemical name
@@ -374,7 +375,7 @@ Partial Public Class FrmMain
         If PLDKRT = 0 Then
             strOut = CStr(BIG) & ","
         Else
-            strOut = CStr(0.693 / PLDKRT)
+            strOut = CStr(0.693 / PLDKRT) & ","
         End If
         strOut = strOut & CStr(BIG) & ",,"
         stream.WriteLine(strOut)
@@ -524,7 +525,7 @@ Partial Public Class FrmMain
 
         stream.WriteLine("VVWM_Parent_DEEM.rdf") 'output file
         stream.WriteLine("VVWM_Degradate1_DEEM.rdf") 'output file
-        stream.WriteLine("VVWM_Degradate2_DEEM.rd") 'output file
+        stream.WriteLine("VVWM_Degradate2_DEEM.rdf") 'output file
         stream.WriteLine("VVWM_Parent_Calendex.rdf") 'output file
         stream.WriteLine("VVWM_Degradate1_Calendex.rdf") 'output file
         stream.WriteLine("VVWM_Degradate2_Calendex.rdf") 'output file
@@ -533,7 +534,9 @@ Partial Public Class FrmMain
         stream.WriteLine("VVWM_15_Degradate1.txt")
         stream.WriteLine("VVWM_15_Degradate2.txt")
 
-        stream.Close()
+        Finally
+            stream.Close()
+        End Try
 
     End Sub
 
