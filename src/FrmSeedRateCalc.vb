@@ -73,8 +73,16 @@ Public Class FrmSeedRateCalc
             Exit Sub
         End If
 
-        Dim seedRate As Single = TxtSeedRate.Text
-        Dim rateInputFromUser As Single = TxtAppRate.Text
+        Dim seedRate As Single
+        Dim rateInputFromUser As Single
+        If Not Single.TryParse(TxtSeedRate.Text, seedRate) Then
+            MsgBox("Seeding rate must be a number.")
+            Exit Sub
+        End If
+        If Not Single.TryParse(TxtAppRate.Text, rateInputFromUser) Then
+            MsgBox("Application rate must be a number.")
+            Exit Sub
+        End If
         Dim rate_kg_ha As Single
 
         ' Each branch gives lb AI per acre; 1.121 turns lb/ac into kg/ha. Example: 10 lb seed/ac
@@ -84,7 +92,11 @@ Public Class FrmSeedRateCalc
             rate_kg_ha = seedRate * rateInputFromUser / 100
             rate_kg_ha = rate_kg_ha * 1.121
         ElseIf (CbxRateUnit.SelectedIndex = 1) Then 'Fl oz/100 lb-seed
-            Dim lbAIperGal As Single = TxtLbAIperGal.Text
+            Dim lbAIperGal As Single
+            If Not Single.TryParse(TxtLbAIperGal.Text, lbAIperGal) Then
+                MsgBox("AI concentration must be a number.")
+                Exit Sub
+            End If
             ' 128 fl oz per gallon turns fl oz of product into gallons, and lb AI/gallon then
             ' gives lb AI.
             rate_kg_ha = seedRate / 128 * lbAIperGal * rateInputFromUser / 100
