@@ -239,12 +239,13 @@ Public Class FrmWaterBody
     Public Sub LoadParameter_from_Scenario(ByVal BinPath As String, ByVal dbase As DAO.Database, ByVal strWaterbody As String, _
                                            ByVal SoilClass As Integer, ByVal DVFFile As String, _
                                            ByVal HLC As Single, ByVal strJulian As String, ByVal strDriftRate As String)
-        Dim rset As DAO.Recordset
+        Dim rset As DAO.Recordset = Nothing
         Dim qdef As DAO.QueryDef
 
         'Retrieve default waterbody parameters from scenario database
         qdef = dbase.CreateQueryDef("", "PARAMETERS [pScenarioName] Text ( 255 ); select * from receivingwater where scenarioname = [pScenarioName]")
         ' Bound as a parameter, so quotes in the name do not alter the query.
+        Try
         qdef.Parameters("pScenarioName").Value = strWaterbody
         rset = qdef.OpenRecordset()
         ' Only the first matching row is read; with no match DAO raises an error here.
@@ -268,8 +269,10 @@ Public Class FrmWaterBody
         D_over_dx = rset.Fields("D_over_dx").Value
         burialflag = rset.Fields("burialflag").Value
 
-        rset.Close()
-        qdef.Close()
+        Finally
+            If rset IsNot Nothing Then rset.Close()
+            qdef.Close()
+        End Try
 
         RunModel(BinPath, SoilClass, DVFFile, HLC, strJulian, strDriftRate)
     End Sub
@@ -898,7 +901,7 @@ Public Class FrmWaterBody
                 fFlow = Math.Min(1.0F, vResid / Ts)
 
                 Msed += vSedIn(iStep)
-                fSettle = 1 - Math.Exp(-(kset / 86400) * Ts)
+                fSettle = 1 - Math.Exp(-kset * Ts)
                 ' Only suspended mass above cssEq·Vws can settle. The clamp below keeps settling
                 ' from ever returning solids to suspension.
                 Msettled = (Msed - cssEq * Vws) * fSettle * fFlow
@@ -1634,6 +1637,7 @@ Public Class FrmWaterBody
         Dim iDay As Integer
         Dim Row() As String
 
+        Try
         iDay = 1
         Do While fs.EndOfStream = False
             Contents = fs.ReadLine()
@@ -1649,7 +1653,9 @@ Public Class FrmWaterBody
 
             iDay += 1
         Loop
-        fs.Close()
+        Finally
+            fs.Close()
+        End Try
 
         'Calculate average temperature for the past 30 days
         Dim iFirstDay As Integer
@@ -1694,7 +1700,7 @@ Public Class FrmWaterBody
         kow = (0.00005 + 0.0032 * kow) * Math.Sqrt(18 / MW)
 
         'Calculate Henry's Law constant
-        If H = 0 Then
+        If H = 0 AndAlso S <> 0 Then
             H = VP / 133.3 / 760 / (S / MW)
             H *= 101325
         End If
