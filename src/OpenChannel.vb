@@ -140,6 +140,7 @@ Module OpenChannel
         ' step.
         Dim infil As Double = Green_Ampt(jrch, yc)
         If (infil = -1.0) Then
+            y(jrch) = 0
             Return 0
         End If
 
@@ -280,14 +281,17 @@ Module OpenChannel
         Dim msg, smsg() As String
         Dim ics As Integer = 1
         ' Lines fill days from 1; more than DAYS lines indexes past the arrays and throws.
-        While Not reader.EndOfStream
-            msg = reader.ReadLine : smsg = msg.Split(" ", 5, StringSplitOptions.RemoveEmptyEntries)
-            prcp(ics) = smsg(1)
-            tmem(ics) = smsg(2)
-            pem(ics) = smsg(3)
-            ics += 1
-        End While
-        reader.Close()
+        Try
+            While Not reader.EndOfStream
+                msg = reader.ReadLine : smsg = msg.Split(" ", 5, StringSplitOptions.RemoveEmptyEntries)
+                prcp(ics) = smsg(1)
+                tmem(ics) = smsg(2)
+                pem(ics) = smsg(3)
+                ics += 1
+            End While
+        Finally
+            reader.Close()
+        End Try
 
 
         '/* READ PRZM INPUT FILE TO GET SUPPORTED and ESTIMATED PARAMETERS */
