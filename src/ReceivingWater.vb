@@ -137,6 +137,7 @@ Module ReceivingWater
         ReDim pstout(n)
         ReDim pstw(n)
         ReDim pstd(n)
+        ReDim qloc(n)
         Dim j As Int32
         For j = 1 To n
             ch_l(j) = dx
@@ -203,6 +204,7 @@ Module ReceivingWater
         Dim s As String = Nothing
 
         Dim time As Int32
+        Try
         For time = 0 To 7200 Step dt
             ' Inflow lasts from tstart to tend. The rest of the 7200 run is recession with no
             ' upstream input.
@@ -222,6 +224,7 @@ Module ReceivingWater
             ' current step.
             For j = 1 To n
                 rthflw3(j)
+                vol_chan1 = (ch_w * dep_chan(j) + chside * dep_chan(j) ^ 2.0) * ch_l(j) + flwout(j)
                 rthsed(j)
             Next
             s = Nothing
@@ -231,7 +234,9 @@ Module ReceivingWater
             sw.WriteLine(s)
             sw.Flush()
         Next
-        sw.Close()
+        Finally
+            sw.Close()
+        End Try
         sw = Nothing
     End Sub
 
@@ -472,7 +477,7 @@ Module ReceivingWater
             Return y
         End If
 
-        If y = 0.0 Then y = (Q * n / 1.49 / Math.Sqrt(ch_s) / ch_w) ^ (5.0 / 3.0)
+        If y = 0.0 Then y = (Q * ch_n / Math.Sqrt(ch_s) / ch_w) ^ (3.0 / 5.0)
 
         yold = -1.0
         iter = 0
@@ -644,7 +649,7 @@ Module ReceivingWater
             End If
             zw = (1.0! - fsed) * Zwater + fsed * zsus
             cmaxw = SOL * 1000000.0 * zw / Zwater
-            mw = pstw(jrch)
+            mw = pstw(jrch) + pstout(jrch - 1)
             If mw > cmaxw Then woverf = True
 
             'effective diffusivities and diffusion lengths
@@ -660,9 +665,8 @@ Module ReceivingWater
             kwat = dtr / volw / zw
             ' When both phases exceed their caps, no exchange happens this step.
             If woverf And doverf Then
-                Exit Sub
-            End If
-            If woverf Then
+                dm = 0.0
+            ElseIf woverf Then
                 dm = dt * kwat * cmaxw
                 mw -= dm
                 md += dm
@@ -677,6 +681,8 @@ Module ReceivingWater
                 mw += dm
                 md -= dm
             End If
+            pstout(jrch) = CSng(mw * flwout(jrch) / (volw + flwout(jrch)))
+            mw -= pstout(jrch)
             pstw(jrch) = mw
             pstd(jrch) = md
         End If
