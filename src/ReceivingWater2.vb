@@ -169,7 +169,7 @@ Module ReceivingWater2
         If Qin = 0 Then
             Return yout
         End If
-        If yin = 0 Then yin = (Qin * n / Math.Sqrt(ch_s) / ch_w) ^ (5 / 3)
+        If yin = 0 Then yin = (Qin * ch_n / Math.Sqrt(ch_s) / ch_w) ^ (3 / 5)
         yf = -1
         K1 = 0
         Dim con As Double
