@@ -77,6 +77,7 @@ Partial Public Class RegEva_main
             conc(i) = CSng(temp(3))
             i = i + 1
         End While
+        f1.Close()
 
         Dim f2 As StreamWriter
         f2 = New StreamWriter(APPPath + "\VFSMOD\inputs\vfsm.ikw", False)
@@ -433,7 +434,7 @@ Partial Public Class RegEva_main
 
         Dim f3 As StreamWriter
         For i = 1 To DAYS
-            temp = lines(i + 3 - 1).Split(" ", 9, StringSplitOptions.RemoveEmptyEntries)
+            temp = lines(i + 3 - 1).Split(" ", 10, StringSplitOptions.RemoveEmptyEntries)
             rain = CDbl(temp(3))
             con = rain * 10
             ' Days at or below the threshold keep their ZTS lines unchanged.
@@ -478,6 +479,7 @@ Partial Public Class RegEva_main
             temp(1) = SysFun.FD(temp(1), 3, True, " ")
             temp(2) = SysFun.FD(temp(2), 3, True, " ") + "      "
             temp(3) = SysFun.FD(temp(3), 14, True, " ")
+            If temp.Length > 9 Then temp(9) = " " + temp(9)
             lines(i + 3 - 1) = Join(temp, Nothing)
         Next
         line = Join(lines, vbCrLf)
