@@ -294,7 +294,7 @@ Partial Public Class RegEva_main
         PopulateUsePatterns()
 
         'calculate DAYS only
-        DAYS = DateDiff(DateInterval.Day, CDate("1/1/1961"), CDate("12/31/1990")) + 1
+        DAYS = DateDiff(DateInterval.Day, New Date(1961, 1, 1), New Date(1990, 12, 31)) + 1
     End Sub
 
     Private Sub ViewHelpToolStripMenuItem_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles ViewHelpToolStripMenuItem.Click
@@ -303,9 +303,9 @@ Partial Public Class RegEva_main
         If My.Computer.FileSystem.FileExists(APPPath & InputName) Then
             Dim help As Process
             help = New Process
-            ' A bare file name works only while the current directory is still the folder that
-            ' APPPath was taken from at load.
-            help.StartInfo.FileName = InputName
+            ' The file is opened by its full path under APPPath, whatever the current directory
+            ' is.
+            help.StartInfo.FileName = APPPath & InputName
             help.StartInfo.UseShellExecute = True 'The file will be opened in the default program
             help.Start()
         Else
