@@ -54,6 +54,8 @@ Partial Public Class RegEva_main
                         strline = "The evaluation to be loaded requires data for " & strChem & "" & Chr(13)
                         strline = strline & "Please prepare modeling input data for this chemical."
                         MsgBox(strline)
+                        trreader.Close() : trreader = Nothing
+                        strModelStatus = "Normal"
                         Exit Sub
                     End If
                 ElseIf strline = "[Scenario]" Then
@@ -66,9 +68,9 @@ Partial Public Class RegEva_main
                     Else
                         obxHPattern.Checked = True
                     cbxHPattern.SelectedIndex = CInt(trreader.ReadLine.Split(vbTab)(0))
-                    ' Consumes the receiving water scenario index written after the use pattern,
+                    ' Restores the receiving water scenario index written after the use pattern,
                     ' so the loop's next read lands on the [Label] header.
-                    strline = trreader.ReadLine
+                    cbxReceivingWaterScenario.SelectedIndex = CInt(trreader.ReadLine.Split(vbTab)(0))
                     End If
                 ElseIf strline = "[Label]" Then
                     ' Value lines are written as value, tab, comment. Keeping field 0 drops the
@@ -388,9 +390,10 @@ Partial Public Class RegEva_main
             CHEMNAME_P = InputBox("Chemical Name = ", "Add a new chemical to the database")
             ' Cancelling the input box returns an empty string, which ends here without adding
             ' anything.
-            If CHEMNAME_P.Length = 0 Then Exit Sub
+            If CHEMNAME_P.Length = 0 Then DBRecordSet.Close() : DBRecordSet = Nothing : Exit Sub
             If CHEMNAME_P.IndexOf(" ") > -1 Or CHEMNAME_P.IndexOf(",") > -1 Then
                 MsgBox("Space and comma are not suggested in chemical name.")
+                DBRecordSet.Close() : DBRecordSet = Nothing
                 Exit Sub
             End If
 
@@ -400,6 +403,7 @@ Partial Public Class RegEva_main
                 ' chemprop table itself.
                 If CHEMNAME_P = strline Then
                     MsgBox("The chemical name of " & CHEMNAME_P & " exists in the database.")
+                    DBRecordSet.Close() : DBRecordSet = Nothing
                     Exit Sub
                 End If
             Next
@@ -410,6 +414,7 @@ Partial Public Class RegEva_main
             DBRecordSet.Close() : DBRecordSet = Nothing
             PREM_Ini(True, True, False)
         Else
+            DBRecordSet.Close() : DBRecordSet = Nothing
             ' Single quotes are doubled so that a name containing an apostrophe stays inside the
             ' SQL string literal.
             SysFun.PopulateData(dgvScenario, DatabasePathName, "chemprop", "MDB", "select * from chemprop where CHEMNAME='" & CHEMNAME_P.Replace("'", "''") & "'", Nothing)
