@@ -271,6 +271,7 @@ Partial Public Class RegEva_main
         'test
         If PROP(colSOL) = BIG Then
             Call MsgBox("Data missing: water solubility (SOL) for " & CHEMNAME & ".", MsgBoxStyle.Critical)
+            rs.Close()
             Return Nothing
         End If
 
@@ -282,12 +283,14 @@ Partial Public Class RegEva_main
                 PROP(colKOC) = KDsoil / (OC1 / 100)
             Else
                 Call MsgBox("Data missing: KOC for " & CHEMNAME & ".", MsgBoxStyle.Critical)
+                rs.Close()
                 Return Nothing
             End If
         End If
 
         If PROP(colTOX) = BIG Then
             Call MsgBox("Data missing: water toxicity (TOX) for " & CHEMNAME & ".", MsgBoxStyle.Critical)
+            rs.Close()
             Return Nothing
         End If
 
@@ -303,6 +306,7 @@ Partial Public Class RegEva_main
             strtemp = strtemp & "3 for μg/g[OC]"
 
             Call MsgBox(strtemp, MsgBoxStyle.Critical)
+            rs.Close()
             Return Nothing
         End If
 
@@ -311,12 +315,13 @@ Partial Public Class RegEva_main
             Select Case CInt(PROP(colTOXSED_UNIT))
                 Case 1, 2, 3  'do nothing
                 Case Else
-                    strtemp = "Undefined unit for sediment toxicity for " & CHEMNAME_P
+                    strtemp = "Undefined unit for sediment toxicity for " & CHEMNAME
                     strtemp = strtemp & ". [TOXSED_UNIT]=1, 2, or 3: " & vbCr & vbCr
                     strtemp = strtemp & "1 for μg/kg[dry sediment]" & vbCr
                     strtemp = strtemp & "2 for μg/L[pore water]" & vbCr
                     strtemp = strtemp & "3 for μg/g[OC]"
                     Call MsgBox(strtemp, MsgBoxStyle.Critical)
+                    rs.Close()
                     Return Nothing
             End Select
         End If
@@ -489,6 +494,7 @@ Partial Public Class RegEva_main
         Dim ff As New IO.StreamReader(APPPath & "PL6\" & strUsePattern)
         Dim fline As String = ff.ReadLine
         fline = ff.ReadLine
+        ff.Close()
         If fline.IndexOf("\") >= 0 Then
             Dim farr() As String = fline.Split("\"c)
             fline = farr(farr.Length - 1)
