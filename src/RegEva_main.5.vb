@@ -15,6 +15,7 @@ Partial Public Class RegEva_main
             My.Computer.FileSystem.DeleteFile(SysFun.InputPath & SysFun.InputName)
         End If
         Dim aWriter As New System.IO.StreamWriter(SysFun.InputPath & SysFun.InputName)
+        Try
 
         Dim aLineData As String = Nothing
 
@@ -291,8 +292,10 @@ Partial Public Class RegEva_main
 
         ' Closing flushes the buffered writer before Notepad opens the file, so the report is
         ' complete when shown.
+        Finally
         aWriter.Close()
         aWriter = Nothing
+        End Try
 
         reportID2 = Process.Start("notepad.exe", SysFun.InputPath & SysFun.InputName).Id
 
@@ -378,12 +381,12 @@ Partial Public Class RegEva_main
         ' go print information
         If bln1 = True Or bln2 = True Then
             pWriter.WriteLine("The following degradates may need model-based evaluation:")
-            pWriter.WriteLine(strDummy)
             If RECOMIDfinal = 70 Then
                 strDummy = strDummy & "Since the modeling results do not support registration, degradate evaluation is not suggested at this time. But the initial screening results should be included in the evaluation report to facilitate the next round of data submission and evaluation." & vbCr & vbCr
             Else
                 strDummy = strDummy & "Please follow the above instructions to prepare degradate toxicity data and identify the degradates for model-based evaluation." & vbCr & vbCr
             End If
+            pWriter.WriteLine(strDummy)
 
         Else
             pWriter.WriteLine("Degradate evaluation is not needed for the pesticide product.")
