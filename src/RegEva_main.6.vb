@@ -67,6 +67,7 @@ Partial Public Class RegEva_main
         ' fixed line; adding or removing a read shifts every later value.
         Dim myStream As New StreamReader(Me.APPPath & "PL6\" & strScenario)
         Dim PRZM As New StreamWriter(Me.APPPath & "PL6\przm5.inp", False)
+        Try
 
 
         Dim line1 As String
@@ -527,10 +528,12 @@ Partial Public Class RegEva_main
         End If
 
         ' Closing flushes przm5.inp, which is overwritten on every call.
+        Finally
         myStream.Close()
         myStream = Nothing
         PRZM.Close()
         PRZM = Nothing
+        End Try
     End Sub
     Private Sub AquaticMain(ByVal AppData(,) As Single)
         Dim fla As Int32
@@ -548,6 +551,8 @@ Partial Public Class RegEva_main
         rs1 = qdf.OpenRecordset()
         tmp3 = rs1.Fields("area").Value
         tmp2 = rs1.Fields("depth_0").Value
+        rs1.Close()
+        qdf.Close()
         If Me.obnUseRate.Checked = True Then
             ' Either branch gives the load placed in RFLX1 on application days: UseRate 10, area
             ' 10000 and AFIELD 10 give 1e-5; depth 2, area 10000, UseConc 100 and AFIELD 10 give
