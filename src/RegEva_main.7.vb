@@ -247,11 +247,17 @@ Partial Public Class RegEva_main
 
         My.Computer.FileSystem.CurrentDirectory = APPPath
 
+        If Not System.IO.File.Exists(APPPath + "PL6\PFAM_" + CHEMNAME_P + "_day.txt") Then
+            MsgBox("PFAM simulation fails!")
+            Exit Sub
+        End If
+
         Dim streamrain As New System.IO.StreamReader(APPPath + "PL6\PFAM_" + CHEMNAME_P + "_day.txt")
 
         ' On an empty day file the concentrations for this compound stay at the zeros set in
         ' PFAMMain.
         If streamrain.EndOfStream = True Then
+            streamrain.Close()
             MsgBox("PFAM simulation fails!")
             Exit Sub
         End If
