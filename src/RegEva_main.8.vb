@@ -177,6 +177,7 @@ Partial Public Class RegEva_main
             prcp(spaincnt) = CSng(sa1(3))
             spaincnt += 1
         Loop
+        MetFile.Close()
 
         objReader = New StreamWriter(APPPath & "\VFSMOD\inputs\vfsm.ikw", False)
         objReader.WriteLine("title")
@@ -395,6 +396,7 @@ Partial Public Class RegEva_main
                     Exit While
                 End If
             End While
+            reader.Close()
 
             'Apply option based on USEPA practice
             Dim Qsurf, Pm1_Qsurf_sed As Double
@@ -568,7 +570,7 @@ Partial Public Class RegEva_main
         ' runoff day.
         stringvalue = MetFile.ReadLine  'skip the header and read the first record
 
-        Do While Not MetFile.EndOfStream
+        Do While stringvalue IsNot Nothing
             sa1 = stringvalue.Split(New Char() {","c}, 6, StringSplitOptions.RemoveEmptyEntries)
 
             i = CInt(sa1(0))
@@ -662,6 +664,7 @@ Partial Public Class RegEva_main
                 lineSegmentNo_next = CInt(sa1(0))
             Else
                 lineSegmentNo_next = DAYS
+                stringvalue = Nothing
             End If
             lineSegmentNo = lineSegmentNo_next - i
 
@@ -687,6 +690,7 @@ Partial Public Class RegEva_main
             sa1(10) = Nothing
             propstring(i + 3 - 1) = Join(sa1, Nothing)
         Loop
+        MetFile.Close()
         sw_names.Close()
 
         'write PRZM simulation results into PRZM file
