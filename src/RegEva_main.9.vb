@@ -74,6 +74,7 @@ Partial Public Class RegEva_main
             TEMP(i) = CSng(datarange(1))
             i = i + 1
         End While
+        sr.Close()
 
         'Create IKW:
         Dim sw1 As New System.IO.StreamWriter(APPPath & "\VFSMOD\inputs\vfsm.ikw", False)
@@ -114,6 +115,7 @@ Partial Public Class RegEva_main
         ' Progress is reported every 300 days.
         Dim e_old = 300, e_new = e_old
         sw = New System.IO.StreamWriter(tfile, False)
+        Try
 
         Dim outinfo As String
         outinfo = "day,Qin(m3),Ein(kg),dQ,dE"
@@ -263,10 +265,13 @@ Partial Public Class RegEva_main
                     Exit While
                 End If
             End While
+            sr.Close()
             sw.WriteLine(outinfo)
 90:     Next
-        sw.Close()
         sp.Stop()
+        Finally
+            sw.Close()
+        End Try
         Return True
     End Function
 
