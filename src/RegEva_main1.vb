@@ -44,9 +44,9 @@ Partial Public Class RegEva_main
             strSplit2 = strN.Split(",".ToCharArray, 2, StringSplitOptions.RemoveEmptyEntries)
             ' txtKD must hold two comma-separated values, soil first and water second. With a
             ' split count of 2, everything after the first comma goes to KDwater. With only one
-            ' value, index 1 does not exist.
+            ' value, KDwater keeps its previous value.
             KDsoil = strSplit2(0)
-            KDwater = strSplit2(1)
+            If strSplit2.Length > 1 Then KDwater = strSplit2(1)
 
         End If
 
@@ -302,10 +302,9 @@ Partial Public Class RegEva_main
             '--this section calculates the outflow leaving the system
             chem_out_tot += chem_out_sw + chem_out_skch
 
-            ' mass_balance adds, for every event, the running input total less the running losses
-            ' and that event's sediment amount. Both running totals grow as the loop goes on, so
-            ' the order of these lines within the loop matters.
-            mass_balance += chem_sw_in_tot - curr_loss - chem_sed
+            ' mass_balance adds, for every event, that event's input less that event's losses
+            ' and sediment amount.
+            mass_balance += chem_sw_in - (chem_deg + chem_infil + chem_out_sw + chem_out_skch) - chem_sed
 
             ' Reductions are percentages. For example, chem_red 40 lets 60% of the input pass.
             chem_pass_tot += (1 - chem_red / 100) * chem_sw_in
@@ -718,13 +717,13 @@ Partial Public Class RegEva_main
                     Select Case mvartmp(colTOXSED_UNIT)
 
                         Case 1 ' mg/kg carbon --> mgl
-                            mvartmp(colTOXSED) = (mvartmp(colTOXSED) / focSED) / KOC
+                            mvartmp(colTOXSED) = (mvartmp(colTOXSED) / focSED) / mvartmp(colKOC)
 
                         Case 2 ' mg/kg clay --> mg/l
                             'not supported by the model, as no data on clay sorption coefficient available
 
                         Case 3 ' ug/g OC --> ug/g org/mg/l
-                            mvartmp(colTOXSED) = mvartmp(colTOXSED) * 1000 / KOC
+                            mvartmp(colTOXSED) = mvartmp(colTOXSED) * 1000 / mvartmp(colKOC)
 
                     End Select
                 End If
@@ -848,14 +847,14 @@ Partial Public Class RegEva_main
                 Select Case mvartmp(colTOXSED_UNIT)
 
                     Case 1 ' mg/kg carbon --> mgl
-                        ' KOC here is the parent's value, also for degradates.
-                        mvartmp(colTOXSED) = (mvartmp(colTOXSED) / focSED) / KOC
+                        ' KOC here is the compound's own value.
+                        mvartmp(colTOXSED) = (mvartmp(colTOXSED) / focSED) / mvartmp(colKOC)
 
                     Case 2 ' mg/kg clay --> mg/l
                         'not supported by the model, as no data on clay sorption coefficient available
 
                     Case 3 ' ug/g OC --> ug/g org/mg/l
-                        mvartmp(colTOXSED) = mvartmp(colTOXSED) * 1000 / KOC
+                        mvartmp(colTOXSED) = mvartmp(colTOXSED) * 1000 / mvartmp(colKOC)
 
                 End Select
             End If
