@@ -38,12 +38,18 @@ Public Class RegEva_ratecal
         Dim fDilutionRefWater As Single = 0
 
         'Retrieve data
+        If Not IsNumeric(txtLabelArea.Text) Or Not IsNumeric(txtAIFraction.Text) Or Not IsNumeric(txtLabelMass.Text) _
+            Or (chkDilution.Checked And (Not IsNumeric(txtDilutionProduct.Text) Or Not IsNumeric(txtDilutionWater.Text))) _
+            Or (txtLbAIperGal.Text <> "" And Not IsNumeric(txtLbAIperGal.Text)) Then
+            MsgBox("Please provide numeric values to calculate application rate.")
+            Exit Sub
+        End If
         If chkDilution.Checked Then
             fDilutionRefMass = txtDilutionProduct.Text
             fDilutionRefWater = txtDilutionWater.Text
         End If
         fLabelArea = txtLabelArea.Text
-        If cbxUnitArea.SelectedItem.ToString = "ft2" Then
+        If Convert.ToString(cbxUnitArea.SelectedItem) = "ft2" Then
             ' 43560 square feet per acre; any other unit is taken as acres.
             fLabelArea = fLabelArea / 43560
         End If
