@@ -530,6 +530,7 @@ Module SysFun
             aDay(IDay) /= LAGD
         Next
         y1 = STAT_percentile(aDay, PERCENTILE, "exc")
+        Array.Clear(aDay, 0, aDay.Length)
         '''''''''''''''''''''''''''Include Lag 4-day
         For IDay = LAGP To DAYS
             aDay(IDay) = 0
@@ -884,6 +885,7 @@ Module SysFun
         Dim y(DAYS) As Single
         Dim objReader As StreamReader = New StreamReader(PRZMMetFile)
         Dim i As Integer = 1
+        Try
         Do Until objReader.EndOfStream = True
             Dim strline As String = objReader.ReadLine
             ' The fourth space-separated field of each line fills y from index 1, so a file
@@ -892,7 +894,9 @@ Module SysFun
             y(i) = CSng(lineArray(3))
             i += 1
         Loop
-        objReader.Close()
+        Finally
+            objReader.Close()
+        End Try
         Dim iC, iB As Integer
         Dim ave As Single
         ' Runs backwards for the same in-place reason: y(i) is overwritten, and its 30-day
