@@ -30,19 +30,24 @@ Public Class agpara
                 Exit Sub
             End If
         End If
-        RegEva_main.DEPI = CSng(txtDEPI.Text)
-        RegEva_main.FEXTRC = CSng(txtFEXTRC.Text)
-        RegEva_main.PLVKRT = CSng(txtPLVKRT.Text)
-        RegEva_main.PLDKRT = CSng(txtPLDKRT.Text)
-        RegEva_main.UPTKF = CSng(txtUPTKF.Text)
-        RegEva_main.IPSCND = CInt(txtIPSCND.Text)
-        If RegEva_main.CAM = 7 Then
-            RegEva_main.TBAND = CSng(txtTBAND.Text)
-        Else
-            ' TBAND applies only to CAM 7, so it is zeroed to keep an earlier value from carrying
-            ' over.
-            RegEva_main.TBAND = 0
-        End If
+        Try
+            RegEva_main.DEPI = CSng(txtDEPI.Text)
+            RegEva_main.FEXTRC = CSng(txtFEXTRC.Text)
+            RegEva_main.PLVKRT = CSng(txtPLVKRT.Text)
+            RegEva_main.PLDKRT = CSng(txtPLDKRT.Text)
+            RegEva_main.UPTKF = CSng(txtUPTKF.Text)
+            RegEva_main.IPSCND = CInt(txtIPSCND.Text)
+            If RegEva_main.CAM = 7 Then
+                RegEva_main.TBAND = CSng(txtTBAND.Text)
+            Else
+                ' TBAND applies only to CAM 7, so it is zeroed to keep an earlier value from carrying
+                ' over.
+                RegEva_main.TBAND = 0
+            End If
+        Catch ex As Exception When TypeOf ex Is InvalidCastException OrElse TypeOf ex Is OverflowException
+            MsgBox("Invalid numeric input!")
+            Exit Sub
+        End Try
         ' Set only on this path, so closing the window any other way leaves it as it was.
         RegEva_main.dialog_normalclose = 1
         Me.Close()
