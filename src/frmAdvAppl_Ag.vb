@@ -19,7 +19,7 @@ Public Class frmAdvAppl_Ag
                 i = i + 1
             Loop
         Else
-            Do While i > Apps
+            Do While i > Apps AndAlso i > 0
                 dgvApps.Rows.RemoveAt(i - 1)
                 i = i - 1
             Loop
