@@ -67,7 +67,7 @@ Partial Public Class FrmMain
         Dim sDKS As Single
         Dim sDKF As Single
 
-        Dim sw As IO.StreamWriter
+        Dim sw As IO.StreamWriter = Nothing
         Dim sr As IO.StreamReader
 
         ' When iDeg is 0, the degradate values stay zero and only one chemical is written.
@@ -103,6 +103,7 @@ Partial Public Class FrmMain
         ' Every scenario read below is positional, so adding or removing any ReadLine misaligns
         ' all later values.
         sr = New IO.StreamReader(SysFun.BINPath & strScenario)
+        Try
         ' False overwrites any earlier przm5.inp.
         sw = New IO.StreamWriter(SysFun.BINPath & "przm5.inp", False)
 
@@ -600,8 +601,10 @@ Partial Public Class FrmMain
         End If
 
         ' przm5.inp is complete only after Close flushes it.
-        sr.Close()
-        sw.Close()
+        Finally
+            sr.Close()
+            If sw IsNot Nothing Then sw.Close()
+        End Try
 
     End Sub
 
