@@ -65,6 +65,9 @@ Public Class frmReceivingWater
 
     Private Sub bntSave_Click(sender As System.Object, e As System.EventArgs) Handles bntSave.Click
         Dim scenarioname As String = Me.scenarioname
+        If Not ValuesAreNumeric() Then
+            Return
+        End If
         Call UpdateScenario(scenarioname)
         MsgBox("Modeling scenario of [" + scenarioname + "] has been updated.")
         Me.Close()
@@ -75,6 +78,15 @@ Public Class frmReceivingWater
         newscenarioname = InputBox("Scenario Name (letters and spaces only) = ", "Add a new scenario to the database")
         ' A cancelled InputBox returns an empty string, so nothing is saved.
         If newscenarioname.Length = 0 Then
+            Return
+        End If
+        If Not ValuesAreNumeric() Then
+            Return
+        End If
+
+        ' The list holds every scenario of the database.
+        If SenderCombobox.Items.Contains(newscenarioname) Then
+            MsgBox("Modeling scenario of [" + newscenarioname + "] already exists. Please choose another name.")
             Return
         End If
 
@@ -125,4 +137,15 @@ Public Class frmReceivingWater
         rsvalue.Close()
         rsvalue = Nothing
     End Sub
+
+    Private Function ValuesAreNumeric() As Boolean
+        Dim i As Integer
+        For i = 0 To 20
+            If Not IsNumeric(dgvReceivingWaterScenario.Item(3, i).Value) Then
+                MsgBox("Row " & (i + 1) & " needs a numeric value.")
+                Return False
+            End If
+        Next i
+        Return True
+    End Function
 End Class
