@@ -34,6 +34,8 @@ Public Class frmRunSpatial
             SCENARIO(i, 1) = rs.Fields("USEPATTERN").Value
             rs.MoveNext()
         Loop
+        rs.Close()
+        rs = Nothing
         getSiteScenarioMap = SCENARIO
     End Function
 
@@ -102,6 +104,7 @@ Public Class frmRunSpatial
         Msql = Msql & " sum(lbs_chm_used)/sum(ACRE_TREATED) AS RATE,first(COUNTY_CD) as COUNTY_CD1 INTO " & PURTableName & "aggr"
         Msql = Msql & " FROM " & PURTableName
         Msql = Msql & " GROUP BY MTRS,USEPATTERN,APPLIC_DT,APPMETH ORDER BY MTRS,USEPATTERN,APPLIC_DT,APPMETH"
+        If TableFun.IsTableExist(dbSpatial, PURTableName & "aggr") Then dbSpatial.Execute("DROP TABLE [" & PURTableName & "aggr]")
         dbSpatial.Execute(Msql)
         PURTableName = PURTableName & "aggr"
     End Sub
@@ -133,7 +136,7 @@ Public Class frmRunSpatial
         myfile.Close()
         myfile = Nothing
 
-        strInput = MTRS & "," & USEPATTERN & "," & totUseKG & "," & strDrft & strEros & "," & strRunf & "," & COUNTY_CD
+        strInput = MTRS & "," & USEPATTERN & "," & totUseKG & "," & strRunf & "," & strEros & "," & strDrft & COUNTY_CD
         pWriter.WriteLine(strInput)
         pWriter.Flush()
     End Sub
@@ -206,7 +209,8 @@ Public Class frmRunSpatial
         ' Applications fill rows 1..200, so one MTRS/pattern group holds at most 200.
         ReDim appData(200, nHead)
         iDeg = 0
-        ' maxDeg and iDeg are zero here, so only the parent-compound slice of CONC is filled.
+        maxDeg = nDeg
+        ' iDeg is zero here, so only the parent-compound slice of CONC is filled.
         ReDim CONC(maxDeg, DAYS, 1)
         Array.Clear(CONC, 0, CONC.Length)
         writerMTRS = New IO.StreamWriter(APPPath & "MTRS.txt", False)
