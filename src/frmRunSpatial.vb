@@ -33,6 +33,7 @@ Public Class FrmRunSpatial
         btnRunSpatial.Enabled = False
 
         Dim dbe As DBEngine = New DBEngine()
+        Try
         dbSpatial = dbe.OpenDatabase(txtDatabase.Text)
 
         PURTableName = txtPURtable.Text
@@ -64,11 +65,13 @@ Public Class FrmRunSpatial
 
         MTRSEEC_Aggregate()
 
-        dbSpatial.Close()
-        dbSpatial = Nothing
+        Finally
+            If (dbSpatial IsNot Nothing) Then dbSpatial.Close()
+            dbSpatial = Nothing
+            btnRunSpatial.Enabled = True
+        End Try
         lblStatus.Text = "Idle"
         pgbSITE.Value = 0
-        btnRunSpatial.Enabled = True
         MsgBox("done!")
 
     End Sub
@@ -208,6 +211,7 @@ Public Class FrmRunSpatial
             SiteScenarioMap(i, 1) = rs.Fields("USEPATTERN").Value
             rs.MoveNext()
         Loop
+        rs.Close()
         GetSiteScenarioMap = SiteScenarioMap
 
     End Function
@@ -562,10 +566,14 @@ Public Class FrmRunSpatial
             pWriter_SITE = New StreamWriter(APPPath & "SITE.txt", True)
         Else
             pWriter = New StreamWriter(APPPath & "MTRS.txt", False)
-            pWriter.WriteLine("MTRS,CW01,CW11,COUNTY_CD")
+            Dim HDR As String = "MTRS"
+            For k As Integer = 0 To nDeg : HDR = HDR & ",CW0" & (k + 1) & ",CW1" & (k + 1) : Next
+            pWriter.WriteLine(HDR & ",COUNTY_CD")
             pWriter_SITE = New StreamWriter(APPPath & "SITE.txt", False)
             pWriter_SITE.WriteLine("MTRS,PATTERN,USEKG,RUNF,EROD,DRFT,CW1,CW21,COUNTY_CD,HUC12")
         End If
+        Dim nSkip As Integer = Idx - 1
+        Try
 
         Dim iDeg As Integer
         Dim UseApps, ApsNo As Integer
@@ -682,9 +690,10 @@ Public Class FrmRunSpatial
             Idx = Idx + 1
             If (Idx Mod 100 = 0) Then
                 pgbSITE.Value = Math.Min(Idx, pgbSITE.Maximum)
-                ' Remaining time scales the elapsed time. For example, 120 s after 1000 of 5000
-                ' records gives 120 × (5 − 1) / 60 = 8 min.
-                lblStatus.Text = "ETC=" & Math.Ceiling(stpMonitor.Elapsed.TotalSeconds * (rsCount / Idx - 1) / 60) & " min"
+                ' Remaining time scales the elapsed time by the records left over those done in
+                ' this run. For example, 120 s for 1000 of 5000 records gives 120 × 4000 / 1000 / 60
+                ' = 8 min.
+                lblStatus.Text = "ETC=" & Math.Ceiling(stpMonitor.Elapsed.TotalSeconds * (rsCount - Idx) / (Idx - nSkip) / 60) & " min"
                 Application.DoEvents()
             End If
 
@@ -698,10 +707,12 @@ Public Class FrmRunSpatial
         PrintSITE(pWriter_SITE, MTRS0, USEPATTERN0, UseMass_total, COUNTY_CD, BINPath & "VVWM_" & CHEMNAME_P & If(USEPATTERN0 = 52, 50, USEPATTERN0))
         PrintMTRS(CONC, pWriter, MTRS0, COUNTY_CD)
 
+        Finally
         rs.Close()
 
         pWriter.Close()
         pWriter_SITE.Close()
+        End Try
         stpMonitor.Stop()
 
     End Sub
