@@ -51,10 +51,11 @@ Public Class frmUrbanModule
             ftIMPby = 0
 
             Dim Wground, Wwall As Single
-            ' The text is converted implicitly, so empty or non-numeric input throws instead of
-            ' returning False.
-            Wground = txtWGround.Text
-            Wwall = txtWWall.Text
+            ' Empty or non-numeric input shows a message and returns False.
+            If Not (Single.TryParse(txtWGround.Text, Wground) AndAlso Single.TryParse(txtWWall.Text, Wwall)) Then
+                MsgBox("Please enter numeric widths of application.", vbCritical)
+                Return False
+            End If
 
 
             ' Cases match the combo item text exactly. Renaming an item in the designer sends it
@@ -207,7 +208,11 @@ Public Class frmUrbanModule
 
     Private Sub btnSubmit_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles btnSubmit.Click
         ' The boxes hold percentages and are converted back to fractions. Empty or non-numeric
-        ' text throws.
+        ' text shows a message.
+        If Not (IsNumeric(txtf1t_adj.Text) And IsNumeric(txtf2t_adj.Text) And IsNumeric(txtf3t_adj.Text) And IsNumeric(txtf4t_adj.Text) And IsNumeric(txtftIMPby_adj.Text)) Then
+            MsgBox("Please enter numeric values for the treated area fractions.", vbCritical)
+            Exit Sub
+        End If
         f1t = txtf1t_adj.Text / 100
         f2t = txtf2t_adj.Text / 100
         f3t = txtf3t_adj.Text / 100
