@@ -261,7 +261,7 @@ Partial Class ricePara
         Me.tlp_Rice.ColumnStyles.Add(New System.Windows.Forms.ColumnStyle(System.Windows.Forms.SizeType.Percent, 47.01754!))
         Me.tlp_Rice.ColumnStyles.Add(New System.Windows.Forms.ColumnStyle(System.Windows.Forms.SizeType.Absolute, 129.0!))
         Me.tlp_Rice.ColumnStyles.Add(New System.Windows.Forms.ColumnStyle(System.Windows.Forms.SizeType.Absolute, 172.0!))
-        Me.tlp_Rice.Controls.Add(Me.txtMMharvest, 0, 3)
+        Me.tlp_Rice.Controls.Add(Me.txtMMharvest, 1, 3)
         Me.tlp_Rice.Controls.Add(Me.Label20, 0, 3)
         Me.tlp_Rice.Controls.Add(Me.txtCoverage, 3, 2)
         Me.tlp_Rice.Controls.Add(Me.txtDDmature, 2, 2)
