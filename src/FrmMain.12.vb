@@ -165,6 +165,9 @@ Partial Public Class FrmMain
                 PROP(i) = CType(rs.Fields(PROPVAR(i)).Value, Single)
             End If
         Next
+        'closes database
+        rs.Close()
+        rs = Nothing
 
         'test
         If PROP(colSOL) = BIG Then
@@ -209,7 +212,7 @@ Partial Public Class FrmMain
             Select Case CInt(PROP(colTOXSED_UNIT))
                 Case 1, 2, 3  'do nothing
                 Case Else
-                    strtemp = "Undefined unit for sediment toxicity for " & CHEMNAME_P
+                    strtemp = "Undefined unit for sediment toxicity for " & CHEMNAME
                     strtemp = strtemp & ". [TOXSED_UNIT]=1, 2, or 3: " & vbCr & vbCr
                     strtemp = strtemp & "1 for μg/kg[dry sediment]" & vbCr
                     strtemp = strtemp & "2 for μg/L[pore water]" & vbCr
@@ -224,10 +227,6 @@ Partial Public Class FrmMain
             ' which makes the Henry constant near zero.
             PROP(colVP) = 10 ^ -15
         End If
-
-        'closes database
-        rs.Close()
-        rs = Nothing
 
         Return PROP
 
