@@ -466,8 +466,8 @@ ErrorMsg:
         ' The day count includes both end dates: 1961 to 1990 gives 10957 days and 1961 to 2014
         ' gives 19723.
         DAYS = CInt(DateDiff(DateInterval.Day, _
-                             CDate("1/1/" & CStr(START_YEAR)), _
-                             CDate("12/31/" & CStr(END_YEAR))) + 1)
+                             New Date(START_YEAR, 1, 1), _
+                             New Date(END_YEAR, 12, 31)) + 1)
 
         BtnSiteCode.Visible = ChkSCNdwv4.Checked
         If strCompileMode = "Dev" Then

@@ -428,7 +428,7 @@ Module SysFun
             y1(366) = 0
             YEAR = YEAR0 + I - 1
             ' Each year takes 365 or 366 days, so a leap year consumes one extra entry of y.
-            DAYS = DateDiff(DateInterval.Day, CDate("1/1/" & YEAR), CDate("12/31/" & YEAR)) + 1
+            DAYS = DateDiff(DateInterval.Day, New Date(YEAR, 1, 1), New Date(YEAR, 12, 31)) + 1
             For K2 = 1 To DAYS
                 y1(K2) = y(K1 + K2 - 1)
             Next
@@ -460,7 +460,7 @@ Module SysFun
         For I = 1 To 30
             a(366) = 0 : b(366) = 0
             YEAR = YEAR0 + I - 1
-            DAYS2 = DateDiff(DateInterval.Day, CDate("1/1/" & YEAR), CDate("12/31/" & YEAR)) + 1 '若出F366, Array a(366) b(366) 排查在31 Dec错误.
+            DAYS2 = DateDiff(DateInterval.Day, New Date(YEAR, 1, 1), New Date(YEAR, 12, 31)) + 1 '若出F366, Array a(366) b(366) 排查在31 Dec错误.
             For K2 = 1 To DAYS2
                 a(K2) = dblS(3, K1 + K2 - 1)
                 b(K2) = dblS(4, K1 + K2 - 1)
