@@ -46,7 +46,7 @@ Partial Public Class RegEva_main
         sw.WriteLine(pair(colAQPHOT)) : sw.WriteLine("40,40,40,")
         sw.WriteLine(pair(colHYDRO))
         sw.WriteLine(pair(colAERO)) : sw.WriteLine("20,20,20,")
-        sw.WriteLine(If(PLDKRT = 0, CStr(BIG) & ",", CStr(0.693 / PLDKRT)) & CStr(BIG) & ",,")
+        sw.WriteLine(If(PLDKRT = 0, CStr(BIG), CStr(0.693 / PLDKRT)) & "," & CStr(BIG) & ",,")
         For Each col As Integer In {colMWT, colVP, colSOL}
             sw.WriteLine(pair(col))
         Next
