@@ -452,6 +452,7 @@ Public Class FrmRunSpatial
         SQL = SQL & " sum(lbs_chm_used)/sum(ACRE_TREATED) As RATE,first(COUNTY_CD) As COUNTY_CD1 INTO " & PURTableName & "aggr"
         SQL = SQL & " FROM " & PURTableName
         SQL = SQL & " GROUP BY MTRS,USEPATTERN,APPLIC_DT,APPMETH ORDER BY MTRS,USEPATTERN,APPLIC_DT,APPMETH"
+        If TableFun.IsTableExist(dbSpatial, PURTableName & "aggr") Then dbSpatial.Execute("DROP TABLE [" & PURTableName & "aggr]")
         dbSpatial.Execute(SQL)
         PURTableName = PURTableName & "aggr"
 
