@@ -245,8 +245,13 @@ Public Class AssessmentTests
     Public Sub ModelsRunAloneWithoutAReport()
         Dim form As FrmMain = MainWindow.Start()
         Try
-            Dim messages = Run(form, "Diuron", "Almonds and stone fruit (orchard)", Sub() form.txtSingleRate.Text = "1", form.BtnRunOnly)
+            Dim messages = Run(form, "Diuron", "Almonds and stone fruit (orchard)", Sub()
+                                                                                        form.txtSingleRate.Text = "1"
+                                                                                        form.txtPLDKRT.Text = "0.0693"
+                                                                                    End Sub, form.BtnRunOnly)
             Assert.StartsWith("The model runs are completed", messages.Last())
+            ' The foliar half-life (ln 2 / rate) and BIG are two fields.
+            Assert.Contains(File.ReadAllLines(Path.Combine("bin", "vvwmTransfer.txt")), Function(l) l.EndsWith(",99995,,") AndAlso Math.Abs(CDbl(l.Split(","c)(0)) - 10) < 0.001)
             Assert.True(File.Exists("EEC_daily.txt"))
             Assert.False(File.Exists("PREM.txt"))
         Finally

@@ -150,7 +150,14 @@ Public Class MainWindowTests
                 form.ChkSCNdwv4.Checked = True
                 Assert.False(form.ChkSCNdwv4.Checked)
                 Choose(form, "Bifenthrin")
-                form.ChkSCNdwv4.Checked = True
+                ' Also where the day comes before the month.
+                Dim culture = Threading.Thread.CurrentThread.CurrentCulture
+                Threading.Thread.CurrentThread.CurrentCulture = New Globalization.CultureInfo("en-GB")
+                Try
+                    form.ChkSCNdwv4.Checked = True
+                Finally
+                    Threading.Thread.CurrentThread.CurrentCulture = culture
+                End Try
                 Assert.Equal({"CA almond (dw_v4)", "CA lettuce (dw_v4)"}, form.cbxHPattern.Items.Cast(Of String))
                 Assert.True(form.BtnSiteCode.Visible)
                 ' The crop layer lookup lists the scenarios of the data file.
@@ -183,6 +190,19 @@ Public Class MainWindowTests
             Assert.Equal(100000.0, CDbl(Value("PREM.dat", "receivingwater", "afield", "scenarioname='My pond'")))
             Assert.Equal("My pond", form.cbxReceivingWaterScenario.Text)
             Assert.Contains("My pond", form.cbxSedimentBasinScenario.Items.Cast(Of String))
+
+            ' Save As under the name of a scenario there is, the read-only one too, saves nothing.
+            Using answers As New DialogAnswers("=USEPA pond")
+                WhileShown(dlg, Sub()
+                                    dlg.dgvReceivingWaterScenario.Item(3, 0).Value = 30000
+                                    Press(dlg.btnSaveAs)
+                                    Press(dlg.btnCancel)
+                                End Sub)
+                Press(form.btnEditReceivingWater)
+                Assert.StartsWith("Modeling scenario of [USEPA pond] already exists", answers.Texts.Single())
+            End Using
+            Assert.Equal(10000.0, CDbl(Value("PREM.dat", "receivingwater", "area", "scenarioname='USEPA pond'")))
+            Assert.Equal(1, form.cbxReceivingWaterScenario.Items.Cast(Of String).Count(Function(s) s = "USEPA pond"))
 
             ' The sediment basin's scenario is saved in place.
             form.cbxSedimentBasinScenario.SelectedItem = "Standard pond"
