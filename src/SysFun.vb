@@ -778,19 +778,19 @@ Module SysFun
         objReader.Close()
 
         Dim strLine2() As String = Split(strFile, vbCrLf)
-        Dim I, III, J, IYr, IMo, OUT_MoAp As Integer
-        ' III = Chemical, J = Met File day, IYr = year of met file, IMo = month of met file
+        Dim I, III, J, IMo, IDy, OUT_MoAp As Integer
+        ' III = application, J = Met File line, IMo = month of met file, IDy = day of met file
         OUT_MoAp = AppData.GetUpperBound(0)
-        ' AppData rows 1 to the upper bound carry the month in column 1 and the two-digit year
-        ' in column 2. Row 0 is not read.
+        ' AppData rows 1 to the upper bound carry the day in column 1 and the month in column
+        ' 2. Row 0 is not read.
         For I = 0 To strLine2.GetUpperBound(0) - 1
-            IYr = CInt(strLine2(I).Substring(1, 2))
-            IMo = CInt(strLine2(I).Substring(3, 2))
-            ' MET file is sorted by year and month, find the scenarios with the same yr and month.
+            IMo = CInt(strLine2(I).Substring(1, 2))
+            IDy = CInt(strLine2(I).Substring(3, 2))
+            ' MET file is sorted by date, find the applications with the same month and day.
             For III = 1 To OUT_MoAp
                 ' Blanks the matching line and the RRdays lines after it. The first matching
                 ' AppData row ends the search.
-                If AppData(III, 1) = IMo And AppData(III, 2) = IYr Then
+                If AppData(III, 1) = IDy And AppData(III, 2) = IMo Then
                     '列出所⑿枰薅鬟的行
                     For J = I To I + RRdays
                         ' The last element of the split is never edited, and the outer loop
@@ -802,10 +802,7 @@ Module SysFun
                         ' long.
                         strLine2(J) = strline.Substring(0, 7) & "      0.00" & strline.Substring(17, 89)
                     Next
-                    ' Jumps past the lines just blanked. Those lines keep their year and
-                    ' month, so the next scanned line can match again. The windows therefore
-                    ' chain through the whole matched month, and the last one runs up to
-                    ' RRdays lines past it.
+                    ' Jumps past the lines just blanked.
                     I = I + RRdays
                     Exit For
                 End If
