@@ -267,11 +267,13 @@ Partial Public Class RegEva_main
                 PROP(i) = CType(rs.Fields(PROPVAR(i)).Value, Single)
             End If
         Next
+        'closes database
+        rs.Close()
+        rs = Nothing
 
         'test
         If PROP(colSOL) = BIG Then
             Call MsgBox("Data missing: water solubility (SOL) for " & CHEMNAME & ".", MsgBoxStyle.Critical)
-            rs.Close()
             Return Nothing
         End If
 
@@ -283,14 +285,12 @@ Partial Public Class RegEva_main
                 PROP(colKOC) = KDsoil / (OC1 / 100)
             Else
                 Call MsgBox("Data missing: KOC for " & CHEMNAME & ".", MsgBoxStyle.Critical)
-                rs.Close()
                 Return Nothing
             End If
         End If
 
         If PROP(colTOX) = BIG Then
             Call MsgBox("Data missing: water toxicity (TOX) for " & CHEMNAME & ".", MsgBoxStyle.Critical)
-            rs.Close()
             Return Nothing
         End If
 
@@ -306,7 +306,6 @@ Partial Public Class RegEva_main
             strtemp = strtemp & "3 for μg/g[OC]"
 
             Call MsgBox(strtemp, MsgBoxStyle.Critical)
-            rs.Close()
             Return Nothing
         End If
 
@@ -321,7 +320,6 @@ Partial Public Class RegEva_main
                     strtemp = strtemp & "2 for μg/L[pore water]" & vbCr
                     strtemp = strtemp & "3 for μg/g[OC]"
                     Call MsgBox(strtemp, MsgBoxStyle.Critical)
-                    rs.Close()
                     Return Nothing
             End Select
         End If
@@ -331,10 +329,6 @@ Partial Public Class RegEva_main
             ' which makes the Henry constant near zero.
             PROP(colVP) = 10 ^ -15
         End If
-
-        'closes database
-        rs.Close()
-        rs = Nothing
 
         Return PROP
 

@@ -383,17 +383,15 @@ Partial Public Class RegEva_main
         If Me.cbxChemname.SelectedItem Is Nothing Then Exit Sub
         CHEMNAME_P = Me.cbxChemname.SelectedItem.ToString
         Dim DBRecordSet As DAO.Recordset
-        DBRecordSet = dbase.OpenRecordset("chemprop", DAO.RecordsetTypeEnum.dbOpenDynaset)
 
         ' This list item starts adding a chemical. It is not a chemical name.
         If CHEMNAME_P = "Add a new chemical..." Then
             CHEMNAME_P = InputBox("Chemical Name = ", "Add a new chemical to the database")
             ' Cancelling the input box returns an empty string, which ends here without adding
             ' anything.
-            If CHEMNAME_P.Length = 0 Then DBRecordSet.Close() : DBRecordSet = Nothing : Exit Sub
+            If CHEMNAME_P.Length = 0 Then Exit Sub
             If CHEMNAME_P.IndexOf(" ") > -1 Or CHEMNAME_P.IndexOf(",") > -1 Then
                 MsgBox("Space and comma are not suggested in chemical name.")
-                DBRecordSet.Close() : DBRecordSet = Nothing
                 Exit Sub
             End If
 
@@ -403,10 +401,10 @@ Partial Public Class RegEva_main
                 ' chemprop table itself.
                 If CHEMNAME_P = strline Then
                     MsgBox("The chemical name of " & CHEMNAME_P & " exists in the database.")
-                    DBRecordSet.Close() : DBRecordSet = Nothing
                     Exit Sub
                 End If
             Next
+            DBRecordSet = dbase.OpenRecordset("chemprop", DAO.RecordsetTypeEnum.dbOpenDynaset)
             DBRecordSet.AddNew()
             DBRecordSet.Fields("CHEMNAME").Value = CHEMNAME_P
             ' 1 is DAO's dbUpdateRegular, which commits the new record immediately.
@@ -414,7 +412,6 @@ Partial Public Class RegEva_main
             DBRecordSet.Close() : DBRecordSet = Nothing
             PREM_Ini(True, True, False)
         Else
-            DBRecordSet.Close() : DBRecordSet = Nothing
             ' Single quotes are doubled so that a name containing an apostrophe stays inside the
             ' SQL string literal.
             SysFun.PopulateData(dgvScenario, DatabasePathName, "chemprop", "MDB", "select * from chemprop where CHEMNAME='" & CHEMNAME_P.Replace("'", "''") & "'", Nothing)
