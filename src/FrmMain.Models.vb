@@ -421,12 +421,13 @@ Partial Public Class FrmMain
         Dim ponding As Single = 0.4
         Dim csoil As Single = 1 - BD1 / 2.65
         Dim NPART As Integer
+        ' The class's largest share of sand, silt or clay gives the particle class, silt on a tie.
         Select Case SoilClass1
             Case 12
                 NPART = 1
-            Case 4, 8, 9
+            Case 4, 5, 8, 9, 11
                 NPART = 2
-            Case 2, 3, 6
+            Case 1, 2, 3, 6, 7, 10
                 NPART = 5
             Case Else
                 MsgBox("Unknown NPART!")

@@ -151,14 +151,15 @@ Partial Public Class RegEva_main
         Dim TextureClass As Integer = CInt(myRecordset.Fields("TextureClass").Value)
         myRecordset.Close()
         myRecordset = Nothing
-        ' Any other texture class only shows a message; ParticleSoilClass then stays 0 and is
-        ' still written to the .isd input.
+        ' The class's largest share of sand, silt or clay gives the particle class, silt where silt
+        ' and clay tie. A class outside 1 to 12 only shows a message; ParticleSoilClass then stays 0
+        ' and is still written to the .isd input.
         Select Case TextureClass
             Case 12
                 ParticleSoilClass = 1
-            Case 4, 8, 9
+            Case 4, 5, 8, 9, 11
                 ParticleSoilClass = 2
-            Case 2, 3, 6
+            Case 1, 2, 3, 6, 7, 10
                 ParticleSoilClass = 5
             Case Else
                 MsgBox("Unknown NPART!")

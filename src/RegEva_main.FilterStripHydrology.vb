@@ -48,13 +48,14 @@ Partial Public Class RegEva_main
         rs.Close()
         rs = Nothing
 
-        ' For any other class only a message is shown, and NPART stays 0 for the run.
+        ' The class's largest share of sand, silt or clay gives the particle class, silt where silt
+        ' and clay tie. A class outside 1 to 12 only shows a message, and NPART stays 0 for the run.
         Select Case TextureClass
             Case 12
                 NPART = 1
-            Case 4, 8, 9
+            Case 4, 5, 8, 9, 11
                 NPART = 2
-            Case 2, 3, 6
+            Case 1, 2, 3, 6, 7, 10
                 NPART = 5
             Case Else
                 MsgBox("Unknown NPART!")

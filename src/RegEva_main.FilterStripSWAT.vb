@@ -51,9 +51,9 @@ Partial Public Class RegEva_main
         Select Case TextureClass
             Case 12 ''clay
                 npart = 1
-            Case 4, 8, 9 ''loam, sandy loam
+            Case 4, 5, 8, 9, 11 ''silt loam, silt, silty clay loam, clay loam, silty clay
                 npart = 2
-            Case 2, 3, 6 ''sand, loamy sand, silt loam
+            Case 1, 2, 3, 6, 7, 10 ''sand, loamy sand, sandy loam, loam, sandy clay loam, sandy clay
                 npart = 5
             Case Else
                 MsgBox("Unknown NPART!")

@@ -183,6 +183,18 @@ Public Class AssessmentTests
             Dim eec As Double = Number("EEC_summary.txt", "daily average, water column")
             Run(form, Nothing, Nothing, Sub() form.txtVL.Text = "60")
             Assert.True(Number("EEC_summary.txt", "daily average, water column") < eec)
+
+            ' Silty clay (class 11) takes silt particles, as silty clay loam (class 8) does.
+            Dim db As DAO.Database = New DAO.DBEngine().OpenDatabase(Path.GetFullPath("PREM.dat"))
+            db.Execute("UPDATE usepattern SET TextureClass=11 WHERE UsePattern=65")
+            db.Close()
+            form.cbxHPattern.SelectedIndex = -1
+            Dim messages = Run(form, Nothing, "Lettuce and leafy vegetables", Sub()
+                                                                                   setup()
+                                                                                   form.txtVL.Text = "45"
+                                                                               End Sub)
+            Assert.DoesNotContain("Unknown NPART!", messages)
+            Assert.StartsWith("2 ", File.ReadAllText(Path.Combine(Models("VFSMOD"), "inputs", "vfsm.isd")))
         Finally
             MainWindow.Close(form)
         End Try
