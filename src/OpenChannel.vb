@@ -446,7 +446,7 @@ Module OpenChannel
         If (psid2 < 0) Then psid2 = 0
         cy(j) = psid2 / (Q_S * dt + vol_s)
     End Function
-    Private Sub VDDHYDday(iDay As Integer, VFShour As Double, BCROPEAK As Double, dailyPRCP As Double, dailyPEVP As Double, dailyTEMP As Double, concESLS As Double, pWriterLog As System.IO.StreamWriter)
+    Private Sub VDDHYDday(iDay As Integer, VFShour As Double, BCROPEAK As Double, dailyPRCP As Double, dailyPEVP As Double, dailyTEMP As Double, concESLS As Double, pWriterLog As System.IO.StreamWriter, Optional pWriterProfile As System.IO.StreamWriter = Nothing)
         ' water kinematic viscosity (m2/s) from the water temperature
         Dim tw As Double = 5 + 0.75 * dailyTEMP
         ' At tw=20 this gives 1.0297, so 1.03e-6 after scaling.
@@ -536,7 +536,8 @@ Module OpenChannel
             For j As Integer = 1 To n
                 msg += SysFun.FF(cy(j) * 1000, 5, 0, True, True) + ","
             Next
-            pWriterLog.WriteLine(msg)
+            ' The concentration profile of each time step goes to a profile log only, where one is given.
+            If pWriterProfile IsNot Nothing Then pWriterProfile.WriteLine(msg)
         Next
         ' Percent reduction in water volume; outflow equal to 60% of inflow gives 40.
         y_rv = 100 * (1 - totl / totalBCROVFS)
@@ -567,7 +568,7 @@ Module OpenChannel
         psidt = Suction * (1 - SUA / FC1) * fpd * 0.95
 
         Dim writerLog As New System.IO.StreamWriter("D:\temp.txt", False)
-        VDDHYDday(1, 3.0, 0.0019, 0, 0.1, 20, 0.55, writerLog)
+        VDDHYDday(1, 3.0, 0.0019, 0, 0.1, 20, 0.55, writerLog, writerLog)
         writerLog.WriteLine("day,Qin(m3),Ein(kg),dQ,dE")
         writerLog.Close()
     End Sub
