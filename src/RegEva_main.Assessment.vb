@@ -529,9 +529,8 @@ Partial Public Class RegEva_main
             'call the main model
 
             If nDeg > 0 Then
-                ' The VFS flag is passed only in the parent-only run.
                 For idEvent = 1 To nDeg
-                    PL6Eval2(CONC, idEvent, propmvar, AppData, False)
+                    PL6Eval2(CONC, idEvent, propmvar, AppData, blnVFS)
                 Next idEvent
             Else
                 PL6Eval2(CONC, 0, propmvar, AppData, blnVFS)
