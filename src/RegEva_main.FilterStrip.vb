@@ -230,10 +230,15 @@ Partial Public Class RegEva_main
         Dim Koc_con As Double = KOC * OC1 / 100 / 1000  'kg OC/L water
 
         Dim Eout_enrich, fppt As Double
-        Eout_enrich = CDbl(InputBox("The fraction of effluent sediment (Eout) contributed by resuspension (0~1)", _
-        "VFS modeling option", "0"))
-        fppt = CDbl(InputBox("The maximum fraction of runoff (Qin) as through flow (0~1)", _
-        "VFS modeling option", "0.3"))
+        ' Cancel or an empty answer ends the run.
+        Dim strAnswer As String = InputBox("The fraction of effluent sediment (Eout) contributed by resuspension (0~1)", _
+        "VFS modeling option", "0")
+        If strAnswer = "" Then sw_names.Close() : Return False
+        Eout_enrich = CDbl(strAnswer)
+        strAnswer = InputBox("The maximum fraction of runoff (Qin) as through flow (0~1)", _
+        "VFS modeling option", "0.3")
+        If strAnswer = "" Then sw_names.Close() : Return False
+        fppt = CDbl(strAnswer)
 
         For ClimateDay = 1 To DAYS
             If ClimateDay = lineNo2 Then
